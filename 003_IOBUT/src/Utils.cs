@@ -113,7 +113,13 @@ namespace IOB_UT
         SV = 0,
         SG = 1,
         SR = 2,
-        SS = 3
+        SS = 3,
+        VERDE = SV,
+        GIALLO = SG,
+        ROSSO = SR,
+        GRIGIO = SS,
+        Off = SS,
+        N_A = SS
     }
 
     [Flags]
@@ -163,7 +169,9 @@ namespace IOB_UT
         OSAI_CNDEX = 4,
         OSAI_OPEN = 5,
         SIEMENS = 6,
-        SIEMENS_TORRI = 7
+        SIEMENS_TORRI = 7,
+        UNKNOWN = ND,
+        OSAI_BC = OSAI_OPEN
     }
 
     public enum CNC_STATUS_OSAI
@@ -197,13 +205,27 @@ namespace IOB_UT
         THND = 12,
         TJOG = 13,
         RMT = 14,
-        REF = 15
+        REF = 15,
+        MDL = 16,
+        MDA = 17,
+        DNC = 18,
+        HND = 19,
+        TEACH = 20,
+        RAPID = 21,
+        RGSTP = 22,
+        REPOS = 23,
+        MPG = 24,
+        undefined = ND,
+        UNDEFINED = ND,
+        Unknown = ND,
+        MEM = MEN
     }
 
     public enum dumpType
     {
         STARTUP = 0,
-        SAMPLE = 1
+        SAMPLE = 1,
+        dumpCampione = SAMPLE
     }
 
     public enum gatherCycle
@@ -212,13 +234,21 @@ namespace IOB_UT
         HF = 1,
         MF = 2,
         LF = 3,
-        VLF = 4
+        VLF = 4,
+        BASE = VHF,
+        RUNN = HF,
+        PROG = MF,
+        OTHER = LF
     }
 
     public enum urlType
     {
         FLog = 0,
-        SignIN = 1
+        SignIN = 1,
+        MP_IP = 2,
+        MP_URL = 3,
+        FLUXLOG = FLog,
+        SIGN_IN = SignIN
     }
 
     #endregion GLOBAL ENUMERATOR DEFINITIONS

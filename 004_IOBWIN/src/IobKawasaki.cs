@@ -23,14 +23,15 @@ namespace IOB_WIN
             try
             {
                 // inizializzo KAWASAKI
-                KAWASAKI_ref = new Commu("TCP " + "192.168.0.92");
+                KAWASAKI_ref = new Commu("TCP " + IOBConf.cncIpAddr);
 
                 if (KAWASAKI_ref.IsConnected)
                 {
                     // Each block checks IsConnected again because any command can drop the link.
                     // The replies are overwritten and not used.
                     resDataArray = KAWASAKI_ref.command("where", 3000);
-                    System.Console.WriteLine(resDataArray[0]);
+                    displayOtherData(resDataArray[0].ToString());
+                    lgInfo(resDataArray[0].ToString());
                 }
 
                 if (KAWASAKI_ref.IsConnected)
@@ -69,7 +70,7 @@ namespace IOB_WIN
             }
             catch (Exception exc)
             {
-                System.Console.WriteLine(exc.Message);
+                parentForm.displayTaskAndLog(exc.Message);
             }
 
         }
@@ -84,9 +85,8 @@ namespace IOB_WIN
                 if (KAWASAKI_ref.IsConnected)
                 {
                     this.resDataArray = this.KAWASAKI_ref.command("TYPE i_cicli", 3000);
-                    // Strips the literal text "/n" and "/r" before parsing. A reply that is not a
-                    // number gives 0.
-                    int.TryParse(this.resDataArray[0].ToString().Replace("/n", "").Replace("/r", ""), out retVal);
+                    // Strips the line ends before parsing. A reply that is not a number gives 0.
+                    int.TryParse(this.resDataArray[0].ToString().Replace("\n", "").Replace("\r", ""), out retVal);
                 }
                 return retVal;
             }
@@ -128,7 +128,8 @@ namespace IOB_WIN
                 // which is left to the library to handle.
                 KAWASAKI_ref.asInquiry = new ASInquiry((as_msg) =>
                 {
-                    Console.WriteLine(as_msg);
+                    displayOtherData(as_msg);
+                    lgInfo(as_msg);
                     if (as_msg.StartsWith("Are you sure ?"))
                     {
                         return "0\n";    // Load

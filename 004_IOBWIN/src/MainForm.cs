@@ -397,6 +397,7 @@ namespace IOB_WIN
 
         private void getIOBAssignmentsToolStripMenuItem_Click(object sender, EventArgs e)
         {
+            openNewChild();
         }
 
         private void mCheckUpdates_Click(object sender, EventArgs e)

@@ -123,11 +123,11 @@ namespace TwinCAT.Mdp
             // -1 marks that nothing has been read yet; the connection overwrites it with the
             // actual byte count.
             readBytes = (Int32)(-1);
-            value = new byte[type.Size];
 
             // The request size is bytes per character times len. With a two-byte-per-character
             // encoding and len 10, 20 bytes are requested.
             Int32 lenCharBuffer = encoding.GetBytes(new char[] { 'a' }).Length * len;
+            value = new byte[lenCharBuffer];
 
             // Only the string category is accepted; anything else throws before any read.
             if (type.Category == DataTypeCategory.String)

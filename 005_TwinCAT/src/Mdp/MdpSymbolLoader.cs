@@ -57,12 +57,12 @@ namespace TwinCAT.Mdp
                 // Hier wird eine generische Instanz eines SymbolFactories erstellt, damit diese bei der Verwendung dynamischer Symbole kein konkretes Symbol von MdpSymbol casten muss
                 factory = new DynamicSymbolFactory(new MdpSymbolFactory(), false);
                 // Hier wird der ValueAccessor instanziert, der Werte lesen und schreiben kann
-                dynamicAccessor = new DynamicValueAccessor(new MdpValueAccessor(dynamicValueFactory, session), dynamicValueFactory, mode);
+                dynamicAccessor = new DynamicValueAccessor(new MdpValueAccessor(new MdpValueFactory((MdpSession)session, mode), session), dynamicValueFactory, mode);
             }
             else
             {
                 factory = new MdpSymbolFactory();
-                dynamicAccessor = new MdpValueAccessor(new ValueFactory(mode), session);
+                dynamicAccessor = new MdpValueAccessor(new MdpValueFactory((MdpSession)session, mode), session);
             }
 
             // Der Binder ist für die Baumsichtbarkeit der Symbole und Typen verantwortlich.

@@ -137,7 +137,7 @@ namespace TwinCAT.Mdp
       MdpModuleStructType moduleDataType = (MdpModuleStructType)structInstance.DataType;
       MdpRpcMethod mdpRpcMethod = (MdpRpcMethod)method;
 
-      byte areaCode = mdpRpcMethod.AreaCode;
+      byte areaCode = (byte)mdpRpcMethod.AreaCode;
       byte tableId = mdpRpcMethod.TableId;
 
       MdpMarshaller marshaller = new MdpMarshaller((MdpBinder)structInstance.Binder);

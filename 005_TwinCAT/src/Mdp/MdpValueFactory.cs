@@ -40,8 +40,8 @@ namespace TwinCAT.Mdp
         }
 
         /// <summary>
-        /// The returned object is the error code, not the value read; it stays -1 when no table or
-        /// module instance is found or the branch reads nothing.
+        /// The returned object is the value read; it stays null when no table or module instance
+        /// is found or the branch reads nothing.
         /// </summary>
         public override object CreateValue(ISymbol symbol, byte[] rawData, int offset, DateTime utcTime)
         {
@@ -122,7 +122,7 @@ namespace TwinCAT.Mdp
                 }
             }
 
-            return errOut;
+            return val;
          }
 
         public override object CreateValue(ISymbol symbol, byte[] rawData, int offset, IValue parent)

@@ -3,12 +3,6 @@ using TwinCAT.Ads;
 
 namespace TwinCAT.SystemService
 {
-    public enum AdsSysAddrRemoteFlag : int
-    {
-        Timeout  		= 0,
-        PersistentNoDial = 0x04
-    };
-	
 	/// <summary>
 	/// Copied field by field by AdsSysAddRemoteMarshaler. The native entry holds a 6-byte net id,
 	/// 10 reserved bytes, flags, the name length, then cbName name bytes.

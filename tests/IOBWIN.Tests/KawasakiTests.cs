@@ -1,0 +1,96 @@
+using System;
+using System.IO;
+using System.Reflection;
+using IOB_WIN;
+using KRcc;
+using MPIOServer;
+using Xunit;
+
+namespace IOBWIN.Tests
+{
+    /// <summary>
+    /// Kawasaki adapter (issue 6): IobKawasaki's start-up against the in-memory controller of stubs/KRcc (conf/KAWASAKI01.ini,
+    /// initial state KRcc.state: i_cicli 4711, cycle RUN, program default under execution).
+    /// </summary>
+    public class KawasakiTests : IDisposable
+    {
+        private const string Code = "KAWASAKI01";
+        private const string SavedFile = "prog/default.as";
+
+        public KawasakiTests()
+        {
+            Controller.Reset();
+            if (File.Exists(SavedFile))
+                File.Delete(SavedFile);
+        }
+
+        public void Dispose()
+        {
+            Controller.Reset();
+        }
+
+        [Fact]
+        public void StartRunsTestCommandsRestoresCounterStopsCycleSavesAndLoadsProgram()
+        {
+            using (MpIoServer server = IobWin.StartServer())
+            using (IobWin.Setting("DemoIn", "False"))
+            {
+                AdapterForm form = IobWin.OpenAdapter(Code);
+                try
+                {
+                    Controller robot = Controller.At("127.0.0.1");
+                    Assert.NotNull(robot);
+                    Assert.Contains("TYPE TASK (1004)", robot.received);
+                    Assert.Contains("i_cicli=100", robot.received);
+                    Assert.Equal(4711, robot.reals["i_cicli"]);
+                    Assert.Equal("HOLD", robot.state["cycle"]);
+                    Assert.Equal("", robot.state["exe"]);
+                    int save = robot.received.IndexOf("SAVE " + SavedFile);
+                    Assert.True(save > robot.received.IndexOf("ferma") && save > robot.received.IndexOf("togli"));
+                    Assert.True(robot.received.IndexOf("LOAD " + SavedFile + " /Q") > save);
+
+                    string saved = File.ReadAllText(SavedFile);
+                    Assert.Contains(".PROGRAM default()", saved);
+                    Assert.Contains("i_cicli = 4711", saved);
+
+                    string monitor = IobWin.OnUi(() => form.dataMonitor_3);
+                    Assert.Contains("JT1", monitor);
+                    Assert.Contains("Are you sure ?", monitor);
+                    Assert.Contains("Load data?", monitor);
+                    Assert.Equal("Adapter Started!", IobWin.OnUi(() => IobWin.Field<System.Windows.Forms.ToolStripStatusLabel>(form, "lblStatus").Text));
+                }
+                finally
+                {
+                    IobWin.Close(form);
+                }
+                string log = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "logs", "IOB-WIN_" + DateTime.Now.ToString("yyyy-MM-dd") + ".log");
+                using (var reader = new StreamReader(new FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)))
+                    Assert.Contains("|" + Code + "|IOB_WIN.IobGeneric|Load data?", reader.ReadToEnd());
+            }
+        }
+
+        [Theory]
+        [InlineData(true, 4711)]   // "4711\r\n"
+        [InlineData(false, 0)]     // undefined variable: the error reply is not a number
+        public void PieceCountParsesTheReplyOfTypeICicli(bool defined, int expected)
+        {
+            using (MpIoServer server = IobWin.StartServer())
+            using (IobWin.Setting("DemoIn", "False"))
+            {
+                AdapterForm form = IobWin.OpenAdapter(Code);
+                try
+                {
+                    Controller robot = Controller.At("127.0.0.1");
+                    if (!defined)
+                        robot.reals.Remove("i_cicli");
+                    PropertyInfo pzCounter = typeof(IobKawasaki).GetProperty("pzCounter", BindingFlags.Instance | BindingFlags.NonPublic);
+                    Assert.Equal(expected, (int)pzCounter.GetValue(form.iob));
+                }
+                finally
+                {
+                    IobWin.Close(form);
+                }
+            }
+        }
+    }
+}
