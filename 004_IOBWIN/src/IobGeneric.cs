@@ -764,8 +764,10 @@ namespace IOB_WIN
             string answ;
             answ = string.Format("http://{0}{1}{2}", currIobConf.serverData.MPIP, currIobConf.serverData.MPURL, currIobConf.serverData.CMDFLOG);
             string[] valori = qDecodeIN(queueVal);
-            answ += string.Format("{0}?flux={1}&&valore={2}", currIobConf.codIOB, valori[1], valori[2]);
-            answ += string.Format("&&dtEve={0}&&dtCurr={1:yyyyMMddHHmmssfff}&&cnt={2}", valori[0], DateTime.Now, valori[3]);
+            // '#' in the value is escaped, or it would start the URL fragment
+            string valore = string.Join("#", valori, 2, valori.Length - 3).Replace("#", "%23");
+            answ += string.Format("{0}?flux={1}&&valore={2}", currIobConf.codIOB, valori[1], valore);
+            answ += string.Format("&&dtEve={0}&&dtCurr={1:yyyyMMddHHmmssfff}&&cnt={2}", valori[0], DateTime.Now, valori[valori.Length - 1]);
 
             return answ;
         }
@@ -1194,7 +1196,7 @@ namespace IOB_WIN
                     contaPz = baseUtils.callUrl(urlGetPzCountRec);
                     lgInfo("Lettura contapezzi da TCiclo dall'url {0} --> {1}", urlGetPzCountRec, contaPz);
                     idxODL = baseUtils.callUrl(urlGetCurrODL);
-                    lgInfo("Lettura ODL dall'url {0} --> {1}", urlGetPzCountRec, idxODL);
+                    lgInfo("Lettura ODL dall'url {0} --> {1}", urlGetCurrODL, idxODL);
                 }
 
                 if (contaPz != "")
@@ -1774,8 +1776,8 @@ namespace IOB_WIN
             string answ = "";
             try
             {
-                // FLog entry layout is timestamp#flow#value#counter; urlFLog reads fields 0 to 3.
-                // A '#' inside the value would shift the fields.
+                // FLog entry layout is timestamp#flow#value#counter; urlFLog takes the first two
+                // fields, the counter last and the value, which may hold '#' itself, in between.
                 answ = string.Format("{0:yyyyMMddHHmmssfff}#{1}#{2}#{3}", DateTime.Now, flusso, valore, counterFLog);
             }
             catch

@@ -7,7 +7,8 @@
 // The file is read again whenever it changes (last write time or length): its entries overwrite those addresses, the
 // rest keeps what the program wrote. No file means an all-zero CNC. Format, one KEY=VALUE a line, '#' or ';' comments:
 //   G43=3                 PMC bytes: area letter G X Y R D, byte index; a list fills the following bytes: X0=5,0,255
-//   D2000.W=1234          16-bit value at that byte (.DW: 32-bit); numbers are decimal, 0x.. hex or 0b.. binary
+//   D2000.D=1234          16-bit value at that byte (.W too; .DW: 32-bit; .B or none: bytes, as above), little-endian;
+//                         numbers are decimal, 0x.. hex or 0b.. binary
 //   PAR6711=42            integer parameter
 //   PRG=O1234             main program name
 //   SYS.CNC_TYPE=31       also SYS.MT_TYPE, SYS.SERIES, SYS.VERSION, SYS.AXES (fixed-width text, space-padded)
@@ -249,7 +250,7 @@ namespace CncLib.CNC
                 int index = int.Parse(addr[0].Substring(1));
                 string width = addr.Length > 1 ? addr[1] : "B";
                 byte[] bytes;
-                if (width == "W")
+                if (width == "D" || width == "W")
                     bytes = BitConverter.GetBytes((ushort)Num(val));
                 else if (width == "DW")
                     bytes = BitConverter.GetBytes((uint)Num(val));

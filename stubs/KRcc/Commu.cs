@@ -4,7 +4,7 @@
 //
 // Initial state: the file named by the environment variable KRCC_STATE, else KRcc.state next to KRcc.dll (a run
 // changes it by editing that file or pointing KRCC_STATE elsewhere). It is read once per address, at the first
-// connection. Its format is the one save() writes and load() reads:
+// connection. Its format is the one save() writes and load() reads (lines outside the sections are comments):
 //   .PROGRAM name()      program lines      .END
 //   .REALS               name = number      .END    (numeric variables, e.g. i_cicli)
 //   .STRINGS             $name = "text"     .END    (string variables, e.g. $id_true)

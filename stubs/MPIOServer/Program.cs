@@ -22,7 +22,13 @@ namespace MPIOServer
             MpIoServer.ParseMpUrl(mpUrl, out int port, out string basePath);
 
             int updatePort = baseUtils.CRI("updatePort");
-            MpIoServer server = new MpIoServer(port, basePath, updatePort, baseUtils.CRS("logFile"))
+            string logFile = baseUtils.CRS("logFile");
+            if (logFile != "")
+            {
+                // beside the exe
+                logFile = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, logFile);
+            }
+            MpIoServer server = new MpIoServer(port, basePath, updatePort, logFile)
             {
                 Iob2Call = baseUtils.CRS("iob2call"),
                 UpdateVersion = baseUtils.CRS("updateVersion"),
@@ -32,8 +38,12 @@ namespace MPIOServer
                 Echo = true
             };
             server.Start();
-            Console.WriteLine("MP/IO server stand-in on http://127.0.0.1:{0}{1}/ (update manifest on port {2}{3})", port, server.BasePath,
-                updatePort, MpIoServer.UpdateHostIsLocal() ? ", host " + MpIoServer.UpdateHost : "");
+            Console.WriteLine("MP/IO server stand-in on http://127.0.0.1:{0}{1}/", port, server.BasePath);
+            if (updatePort > 0 && server.UpdateError == null)
+            {
+                Console.WriteLine("update manifest on port {0}{1}", updatePort,
+                    MpIoServer.UpdateHostIsLocal() ? ", host " + MpIoServer.UpdateHost : " (add '127.0.0.1 " + MpIoServer.UpdateHost + "' to /etc/hosts)");
+            }
             ManualResetEvent stop = new ManualResetEvent(false);
             Console.CancelKeyPress += (s, e) => { e.Cancel = true; stop.Set(); };
             stop.WaitOne();

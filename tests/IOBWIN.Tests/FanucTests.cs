@@ -27,7 +27,7 @@ namespace IOBWIN.Tests
         /// <summary>Content of the in-memory CNC for a test (lines as in CncLib.state); Dispose removes it</summary>
         private static IDisposable CncState(params string[] lines)
         {
-            string path = Path.Combine(Path.GetTempPath(), "CncLib.test.state");
+            string path = Path.GetTempFileName();
             File.WriteAllLines(path, lines);
             string old = Environment.GetEnvironmentVariable("CNCLIB_STATE");
             Environment.SetEnvironmentVariable("CNCLIB_STATE", path);
@@ -46,10 +46,10 @@ namespace IOBWIN.Tests
             File.SetLastWriteTimeUtc(path, DateTime.UtcNow.AddSeconds(1));
         }
 
-        /// <summary>appSettings for a test, on top of DemoIn=False (the CNC, not the sim file) and the program path prefix</summary>
+        /// <summary>appSettings for a test, on top of DemoIn=False (inputs from the CNC, not from the sim file)</summary>
         private static IDisposable Settings(params string[] keyValues)
         {
-            IDisposable[] all = new[] { "DemoIn=False", "basePrgMemPath=//CNC_MEM/USER/PATH1/" }.Concat(keyValues).Select(kv => IobWin.Setting(kv.Split('=')[0], kv.Split('=')[1])).ToArray();
+            IDisposable[] all = new[] { "DemoIn=False" }.Concat(keyValues).Select(kv => IobWin.Setting(kv.Split('=')[0], kv.Split('=')[1])).ToArray();
             return new Undo(() => { foreach (IDisposable d in all.Reverse()) d.Dispose(); });
         }
 
@@ -109,7 +109,8 @@ namespace IOBWIN.Tests
             using (MpIoServer server = IobWin.StartServer())
             using (Settings("enableContapezzi=False", "enableMode=True", "enableOverrides=True",
                 "enableSysInfo=True", "enableDynData=True", "SendFeedSpeed=False", "SendAxPos=True"))
-            using (CncState("G43=3", "G30=120", "G12=25", "PRG=//CNC_MEM/USER/PATH1/O4711", "SYS.CNC_TYPE=31", "SYS.SERIES=G421",
+            using (CncState("G43=3", "G30=120", "G12=25", "PRG=//CNC_MEM/USER/PATH1/O4711", "SYS.CNC_TYPE=31", "SYS.MT_TYPE=M", "SYS.SERIES=G421",
+                "SYS.VERSION=08.0", "SYS.AXES=3", "SYS.MAX_AXIS=8",
                 "DYN.ACTF=800", "DYN.ACTS=5000", "DYN.ABS=10,-20"))
             {
                 AdapterForm form = IobWin.OpenAdapter("FANUC01");
@@ -122,8 +123,8 @@ namespace IOBWIN.Tests
                     Assert.Equal("O4711", flog("PROG"));
                     Assert.Equal("G421", flog("SER"));
                     Assert.Equal("-20", flog("POS_02"));
-                    Assert.StartsWith("FEED 800", flog("DYNDATA"));
-                    Assert.StartsWith("31", flog("SYSINFO"));
+                    Assert.Equal("FEED 800#SPEED_RPM 5000", flog("DYNDATA"));
+                    Assert.Equal("31#M #G421#08.0#3 #8", flog("SYSINFO"));
                     // SendFeedSpeed off: no separate FEED
                     Assert.DoesNotContain(server.RequestsFor("flog", "FANUC01"), r => r.Query["flux"] == "FEED");
                 }
@@ -208,7 +209,7 @@ namespace IOBWIN.Tests
         [InlineData("BIT1=X0.0", "X0=1", 0x03)]
         [InlineData("BIT1=!X0.0", "X0=1", 0x01)]
         [InlineData("BIT1=!X0.0", "X0=0", 0x03)]
-        [InlineData("BIT5=G43.1;BIT6=R3.7;BIT7=!Y1.2", "G43=2;R3=0x80;Y1=4", 0x61)]
+        [InlineData("BIT5=X2.1;BIT6=R3.7;BIT7=!Y1.2", "X2=2;R3=0x80;Y1=4", 0x61)]
         public void BitMapSetsInputBits(string map, string cnc, int expected)
         {
             using (Settings("enableContapezzi=False"))

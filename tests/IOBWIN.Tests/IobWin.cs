@@ -1,5 +1,4 @@
 using System;
-using System.Collections.Specialized;
 using System.Configuration;
 using System.IO;
 using System.Linq;
@@ -149,22 +148,27 @@ namespace IOBWIN.Tests
         }
 
         /// <summary>
-        /// Changes an appSetting for the test (the code reads them at each use); Dispose restores it.
+        /// Changes an appSetting for the test (the code reads them at each use); Dispose restores it. Mono builds
+        /// ConfigurationManager.AppSettings anew at each call from the configuration its config system holds, so the
+        /// value is set there.
         /// </summary>
         public static IDisposable Setting(string key, string value)
         {
-            NameValueCollection settings = ConfigurationManager.AppSettings;
-            PropertyInfo ro = typeof(NameObjectCollectionBase).GetProperty("IsReadOnly", BindingFlags.Instance | BindingFlags.NonPublic);
-            string old = settings[key];
-            ro.SetValue(settings, false);
-            settings[key] = value;
+            object configSystem = typeof(ConfigurationManager).GetField("configSystem", BindingFlags.Static | BindingFlags.NonPublic).GetValue(null);
+            Configuration cfg = (Configuration)configSystem.GetType()
+                .GetProperty("Configuration", BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(configSystem);
+            KeyValueConfigurationCollection kv = cfg.AppSettings.Settings;
+            string old = kv[key]?.Value;
+            if (old == null)
+                kv.Add(key, value);
+            else
+                kv[key].Value = value;
             return new Undo(() =>
             {
-                ro.SetValue(settings, false);
                 if (old == null)
-                    settings.Remove(key);
+                    kv.Remove(key);
                 else
-                    settings[key] = old;
+                    kv[key].Value = old;
             });
         }
 

@@ -159,15 +159,16 @@ namespace IOBWIN.Tests
         }
 
         /// <summary>
-        /// URLs of an IOB from its INI: server keys missing there come from the main INI (MPIP, MPURL with the port).
+        /// URLs of an IOB from its INI: server keys missing there come from the main INI (MPIP, MPURL with the port); a
+        /// value holding '#' (the queue's separator) is sent whole.
         /// </summary>
         [Theory]
         [InlineData("", "http://127.0.0.1:8090/MP/IO/IOB/input/URL1?valore=1B&&dtEve=20240102030405006&&dtCurr=",
-            "http://127.0.0.1:8090/MP/IO/IOB/flog/URL1?flux=PROG&&valore=O100&&dtEve=20240102030405006&&dtCurr=",
+            "http://127.0.0.1:8090/MP/IO/IOB/flog/URL1?flux=DYNDATA&&valore=FEED 1200%23SPEED_RPM 8000&&dtEve=20240102030405006&&dtCurr=",
             "http://127.0.0.1:8090/MP/IO/IOB/setCounter/URL1?counter=")]
         [InlineData("[SERVER]\nMPIP=http://127.0.0.1\nMPURL=:9000/X\nCMDBASE=/in/\nCMDFLOG=/fl/\nCMDALIVE=/A\n",
             "http://127.0.0.1:9000/X/in/URL1?valore=1B&&dtEve=20240102030405006&&dtCurr=",
-            "http://127.0.0.1:9000/X/fl/URL1?flux=PROG&&valore=O100&&dtEve=20240102030405006&&dtCurr=",
+            "http://127.0.0.1:9000/X/fl/URL1?flux=DYNDATA&&valore=FEED 1200%23SPEED_RPM 8000&&dtEve=20240102030405006&&dtCurr=",
             "http://127.0.0.1:9000/X/A/setCounter/URL1?counter=")]
         public void UrlBuilding(string serverSection, string input, string flog, string setCounter)
         {
@@ -178,7 +179,7 @@ namespace IOBWIN.Tests
                 string urlIn = iob.urlInput("20240102030405006#1B#7");
                 Assert.StartsWith(input, urlIn);
                 Assert.EndsWith("&&cnt=7", urlIn);
-                string urlFl = iob.urlFLog("20240102030405006#PROG#O100#12");
+                string urlFl = iob.urlFLog("20240102030405006#DYNDATA#FEED 1200#SPEED_RPM 8000#12");
                 Assert.StartsWith(flog, urlFl);
                 Assert.EndsWith("&&cnt=12", urlFl);
                 Assert.Equal(setCounter, iob.urlSetPzCount);

@@ -56,7 +56,7 @@ namespace IOBWIN.Tests
 
                     // the PLC's count reaches the server one piece a pulse (bit 2 of the input)
                     Assert.NotNull(server.WaitFor(r => r.Command == "setCounter" && r.Code == "TORRI01" && r.Query["counter"] == "2", Wait));
-                    Assert.Equal("1", server.RequestsFor("setCounter", "TORRI01").First().Query["counter"]);
+                    Assert.Equal(new[] { "1", "2" }, server.RequestsFor("setCounter", "TORRI01").Select(r => r.Query["counter"]).Where(c => c != "0").Distinct());
                     Assert.Contains(server.RequestsFor("input", "TORRI01"), r => r.Query["valore"] == "1F");
 
                     // the PLC's data block changes: the new input follows
@@ -111,21 +111,15 @@ namespace IOBWIN.Tests
         public void TorriDecodesPieceCountBigEndian(string pzCountMode, int expected)
         {
             File.WriteAllText(plcFile, "DB700 SIZE 36\n");
-            using (IobWin.Setting("enableContapezzi", "False"))
-            {
-                IobConfiguration conf = AdapterForm.loadIobConf("TORRI01");
-                conf.optPar["PZCOUNT_MODE"] = pzCountMode;
-                AdapterForm form = IobWin.OnUi(() => new AdapterForm("TORRI01"));
-                IobSiemensTorri torri = IobWin.OnUi(() => new IobSiemensTorri(form, conf));
-                // the block read holds byte i at offset i
-                torri.RawInput = Enumerable.Range(0, 36).Select(i => (byte)i).ToArray();
-                using (IobWin.Setting("enableContapezzi", "True"))
-                {
-                    torri.processContapezzi();
-                }
-                IobWin.OnUi(() => form.Dispose());
-                Assert.Equal(expected, typeof(IobGeneric).GetField("lastCountCNC", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(torri));
-            }
+            IobConfiguration conf = AdapterForm.loadIobConf("TORRI01");
+            conf.optPar["PZCOUNT_MODE"] = pzCountMode;
+            AdapterForm form = IobWin.OnUi(() => new AdapterForm("TORRI01"));
+            IobSiemensTorri torri = IobWin.OnUi(() => new IobSiemensTorri(form, conf));
+            IobWin.OnUi(() => form.Dispose());
+            // the block read holds byte i at offset i
+            torri.RawInput = Enumerable.Range(0, 36).Select(i => (byte)i).ToArray();
+            torri.processContapezzi();
+            Assert.Equal(expected, typeof(IobGeneric).GetField("lastCountCNC", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(torri));
         }
     }
 }
