@@ -59,53 +59,65 @@ Namespace OpenControl
             MyBase.New(New BasicHttpBinding(), New EndpointAddress(remoteAddress))
         End Sub
 
+        ''' <summary>Runs a call with no SynchronizationContext: under Mono the HTTP channel posts its completion to
+        ''' the caller's context, which a UI thread blocked in the call never runs.</summary>
+        Private Shared Function Sync(Of T)(f As Func(Of T)) As T
+            Dim ctx As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+            Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+            Try
+                Return f()
+            Finally
+                Threading.SynchronizationContext.SetSynchronizationContext(ctx)
+            End Try
+        End Function
+
         Public Function BootPhaseEnquiry(req As BootPhaseEnquiry) As BootPhaseEnquiryR
-            Return Channel.BootPhaseEnquiry(New BootPhaseEnquiryMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.BootPhaseEnquiry(New BootPhaseEnquiryMsg With {.Body = req})).Body
         End Function
         Public Function ReadVarText(req As ReadVarText) As ReadVarTextR
-            Return Channel.ReadVarText(New ReadVarTextMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.ReadVarText(New ReadVarTextMsg With {.Body = req})).Body
         End Function
         Public Function WriteVarText(req As WriteVarText) As WriteVarTextR
-            Return Channel.WriteVarText(New WriteVarTextMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.WriteVarText(New WriteVarTextMsg With {.Body = req})).Body
         End Function
         Public Function ReadVarWord(req As ReadVarWord) As ReadVarWordR
-            Return Channel.ReadVarWord(New ReadVarWordMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.ReadVarWord(New ReadVarWordMsg With {.Body = req})).Body
         End Function
         Public Function ReadVarDouble(req As ReadVarDouble) As ReadVarDoubleR
-            Return Channel.ReadVarDouble(New ReadVarDoubleMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.ReadVarDouble(New ReadVarDoubleMsg With {.Body = req})).Body
         End Function
         Public Function WriteVarWordBit(req As WriteVarWordBit) As WriteVarWordBitR
-            Return Channel.WriteVarWordBit(New WriteVarWordBitMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.WriteVarWordBit(New WriteVarWordBitMsg With {.Body = req})).Body
         End Function
         Public Function WriteVarWord(req As WriteVarWord) As WriteVarWordR
-            Return Channel.WriteVarWord(New WriteVarWordMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.WriteVarWord(New WriteVarWordMsg With {.Body = req})).Body
         End Function
         Public Function WriteVarDouble(req As WriteVarDouble) As WriteVarDoubleR
-            Return Channel.WriteVarDouble(New WriteVarDoubleMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.WriteVarDouble(New WriteVarDoubleMsg With {.Body = req})).Body
         End Function
         Public Function SetProcessMode(req As SetProcessMode) As SetProcessModeR
-            Return Channel.SetProcessMode(New SetProcessModeMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.SetProcessMode(New SetProcessModeMsg With {.Body = req})).Body
         End Function
         Public Function GetNcInfo1(req As GetNcInfo1) As GetNcInfo1R
-            Return Channel.GetNcInfo1(New GetNcInfo1Msg With {.Body = req}).Body
+            Return Sync(Function() Channel.GetNcInfo1(New GetNcInfo1Msg With {.Body = req})).Body
         End Function
         Public Function SelectPartProgramFromDrive(req As SelectPartProgramFromDrive) As SelectPartProgramFromDriveR
-            Return Channel.SelectPartProgramFromDrive(New SelectPartProgramFromDriveMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.SelectPartProgramFromDrive(New SelectPartProgramFromDriveMsg With {.Body = req})).Body
         End Function
         Public Function GetActivePartProgram(req As GetActivePartProgram) As GetActivePartProgramR
-            Return Channel.GetActivePartProgram(New GetActivePartProgramMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.GetActivePartProgram(New GetActivePartProgramMsg With {.Body = req})).Body
         End Function
         Public Function GetOffsetTabRecordII(req As GetOffsetTabRecordII) As GetOffsetTabRecordIIR
-            Return Channel.GetOffsetTabRecordII(New GetOffsetTabRecordIIMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.GetOffsetTabRecordII(New GetOffsetTabRecordIIMsg With {.Body = req})).Body
         End Function
         Public Function PutFile(req As PutFile) As PutFileR
-            Return Channel.PutFile(New PutFileMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.PutFile(New PutFileMsg With {.Body = req})).Body
         End Function
         Public Function ReadPartProgramMsg(req As ReadPartProgramMsg) As ReadPartProgramMsgR
-            Return Channel.ReadPartProgramMsg(New ReadPartProgramMsgMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.ReadPartProgramMsg(New ReadPartProgramMsgMsg With {.Body = req})).Body
         End Function
         Public Function GetPartProgramLines(req As GetPartProgramLines) As GetPartProgramLinesR
-            Return Channel.GetPartProgramLines(New GetPartProgramLinesMsg With {.Body = req}).Body
+            Return Sync(Function() Channel.GetPartProgramLines(New GetPartProgramLinesMsg With {.Body = req})).Body
         End Function
     End Class
 
