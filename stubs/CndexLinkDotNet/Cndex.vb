@@ -1,8 +1,3 @@
-Imports System.Collections.Generic
-Imports System.Globalization
-Imports System.IO
-Imports System.Text
-
 ' Stand-in for the CNC link library that zalveVan's ComCNOsai calls (the maker's library is not to be
 ' had): an in-memory CNC that keeps the state the *_C functions read and change.
 '
@@ -24,6 +19,11 @@ Imports System.Text
 ' Every *_C function returns 1 on success, 0 on failure (bytes copied for LogFSTransferFileW_C) and
 ' sets ErrClass/ErrNum: 0/0 on success; 3/20 unknown NC name or session not open; 10/4 invalid
 ' parameter (area, address, record, process, mode, axis); 4/66 part program or file not found.
+Imports System.Collections.Generic
+Imports System.Globalization
+Imports System.IO
+Imports System.Text
+
 Namespace CndexLinkDotNet
 
     Public Class Cndex
