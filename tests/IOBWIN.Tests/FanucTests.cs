@@ -31,7 +31,7 @@ namespace IOBWIN.Tests
             File.WriteAllLines(path, lines);
             string old = Environment.GetEnvironmentVariable("CNCLIB_STATE");
             Environment.SetEnvironmentVariable("CNCLIB_STATE", path);
-            return new Undo(() =>
+            return new IobWin.Undo(() =>
             {
                 Environment.SetEnvironmentVariable("CNCLIB_STATE", old);
                 File.Delete(path);
@@ -50,7 +50,7 @@ namespace IOBWIN.Tests
         private static IDisposable Settings(params string[] keyValues)
         {
             IDisposable[] all = new[] { "DemoIn=False" }.Concat(keyValues).Select(kv => IobWin.Setting(kv.Split('=')[0], kv.Split('=')[1])).ToArray();
-            return new Undo(() => { foreach (IDisposable d in all.Reverse()) d.Dispose(); });
+            return new IobWin.Undo(() => { foreach (IDisposable d in all.Reverse()) d.Dispose(); });
         }
 
         [Fact]
@@ -61,7 +61,7 @@ namespace IOBWIN.Tests
             using (MpIoServer server = IobWin.StartServer())
             using (Settings())
             using (CncState("X0=0b10"))
-            using (new Undo(() => File.WriteAllText(ini, mainIni)))
+            using (new IobWin.Undo(() => File.WriteAllText(ini, mainIni)))
             {
                 File.WriteAllText(ini, mainIni.Replace("STARTLIST=DEMO01", "STARTLIST=FANUC01"));
                 MainForm main = IobWin.OpenMainForm();
@@ -169,7 +169,7 @@ namespace IOBWIN.Tests
             using (MpIoServer server = IobWin.StartServer())
             using (Settings("enableContapezzi=False", "doStartMemDump=True", "doSampleMemory=True"))
             using (CncState("D2000=1,2,3,4", "X0=0b101", "PAR6711=42"))
-            using (new Undo(() => { if (Directory.Exists(dir)) Directory.Delete(dir, true); }))
+            using (new IobWin.Undo(() => { if (Directory.Exists(dir)) Directory.Delete(dir, true); }))
             {
                 AdapterForm form = IobWin.OpenAdapter("FANUC01");
                 try
@@ -271,22 +271,6 @@ namespace IOBWIN.Tests
                 {
                     IobWin.Close(form);
                 }
-            }
-        }
-
-        private sealed class Undo : IDisposable
-        {
-            private Action undo;
-
-            public Undo(Action undo)
-            {
-                this.undo = undo;
-            }
-
-            public void Dispose()
-            {
-                undo?.Invoke();
-                undo = null;
             }
         }
     }

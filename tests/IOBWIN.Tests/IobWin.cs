@@ -193,7 +193,7 @@ namespace IOBWIN.Tests
             return new Undo(() => File.WriteAllText(path, old));
         }
 
-        private sealed class Undo : IDisposable
+        internal sealed class Undo : IDisposable
         {
             private Action undo;
 
