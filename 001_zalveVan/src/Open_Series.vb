@@ -618,8 +618,7 @@ Public Class Open_Series
         OsaiProcessInfoR = OsaiServer.GetNcInfo1(osaiProcessInfo)
 
         If OsaiProcessInfoR.retval > 0 Then
-            ' This returns the progrtool field of GetNcInfo1, not actualtool.
-            Return OsaiProcessInfoR.GetInfo.progrtool
+            Return OsaiProcessInfoR.GetInfo.actualtool
         Else
             Return 0
         End If

@@ -30,8 +30,7 @@ namespace IOB_WIN
                     // Each block checks IsConnected again because any command can drop the link.
                     // The replies are overwritten and not used.
                     resDataArray = KAWASAKI_ref.command("where", 3000);
-                    displayOtherData(resDataArray[0].ToString());
-                    lgInfo(resDataArray[0].ToString());
+                    System.Console.WriteLine(resDataArray[0]);
                 }
 
                 if (KAWASAKI_ref.IsConnected)
@@ -70,7 +69,7 @@ namespace IOB_WIN
             }
             catch (Exception exc)
             {
-                parentForm.displayTaskAndLog(exc.Message);
+                System.Console.WriteLine(exc.Message);
             }
 
         }
@@ -85,8 +84,9 @@ namespace IOB_WIN
                 if (KAWASAKI_ref.IsConnected)
                 {
                     this.resDataArray = this.KAWASAKI_ref.command("TYPE i_cicli", 3000);
-                    // Strips the line ends before parsing. A reply that is not a number gives 0.
-                    int.TryParse(this.resDataArray[0].ToString().Replace("\n", "").Replace("\r", ""), out retVal);
+                    // Strips the literal text "/n" and "/r" before parsing. A reply that is not a
+                    // number gives 0.
+                    int.TryParse(this.resDataArray[0].ToString().Replace("/n", "").Replace("/r", ""), out retVal);
                 }
                 return retVal;
             }
@@ -128,8 +128,7 @@ namespace IOB_WIN
                 // which is left to the library to handle.
                 KAWASAKI_ref.asInquiry = new ASInquiry((as_msg) =>
                 {
-                    displayOtherData(as_msg);
-                    lgInfo(as_msg);
+                    Console.WriteLine(as_msg);
                     if (as_msg.StartsWith("Are you sure ?"))
                     {
                         return "0\n";    // Load

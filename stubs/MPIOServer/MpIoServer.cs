@@ -1,7 +1,7 @@
 // Stand-in for the iFactory MP/IO server that IOB-WIN (004_IOBWIN) reports to over plain HTTP GETs, and for the
 // update host that serves the AutoUpdater manifest. It listens on 127.0.0.1 only, answers the IOB URLs
-// (OK to alive, enabled, input, flog, setCounter and the rest; the numbers it keeps to getCurrODL, getCounter and
-// getCounterTCRec, where setCounter changes what getCounter returns; its own IOB code to getIob2call), serves
+// (OK to alive, enabled, input, flog, setCounter and the rest; the work order to getCurrODL; the count that
+// setCounter registered for the IOB to getCounter and getCounterTCRec; its own IOB code to getIob2call), serves
 // manifest.xml under /MAPO/IOB-WIN/{branch}/ on the update port, and records every request it gets.
 using System;
 using System.Collections.Generic;
@@ -26,7 +26,7 @@ namespace MPIOServer
         /// <summary>Path after the base path (MPURL's path), e.g. /IOB/input/DEMO01</summary>
         public string Path;
         /// <summary>IOB command: alive, enabled, input, flog, getCurrODL, setCounter, getCounter, getCounterTCRec,
-        /// setM2IOB, getOreCntr, sendRebootGateway, getIob2call, sendReboot, manifest; or the path for anything else</summary>
+        /// setM2IOB, sendRebootGateway, getIob2call, sendReboot, manifest; or the path for anything else</summary>
         public string Command;
         /// <summary>IOB code in the path (or GWIP for the gateway calls)</summary>
         public string Code;
@@ -52,7 +52,6 @@ namespace MPIOServer
         private readonly List<MpIoRequest> requests = new List<MpIoRequest>();
         private readonly object sync = new object();
         private readonly Dictionary<string, int> counters = new Dictionary<string, int>();
-        private readonly Dictionary<string, int> countersTCRec = new Dictionary<string, int>();
         private readonly Dictionary<string, int> odl = new Dictionary<string, int>();
         private Thread worker;
         private Thread updateWorker;
@@ -77,11 +76,6 @@ namespace MPIOServer
         public HashSet<string> DisabledIob = new HashSet<string>();
         /// <summary>Also echo each request on the console</summary>
         public bool Echo = false;
-
-        /// <summary>
-        /// Fired for every request, after it is answered.
-        /// </summary>
-        public event Action<MpIoRequest> RequestReceived;
 
         public MpIoServer(int port, string basePath = "/MP/IO", int updatePort = 0, string logFile = null)
         {
@@ -236,27 +230,11 @@ namespace MPIOServer
             }
         }
 
-        public int GetCounter(string code)
-        {
-            lock (sync)
-            {
-                return counters.TryGetValue(code, out int n) ? n : StartCounter;
-            }
-        }
-
         public void SetODL(string code, int value)
         {
             lock (sync)
             {
                 odl[code] = value;
-            }
-        }
-
-        public void SetCounterTCRec(string code, int value)
-        {
-            lock (sync)
-            {
-                countersTCRec[code] = value;
             }
         }
 
@@ -349,13 +327,12 @@ namespace MPIOServer
                 log.WriteLine(rec);
             if (Echo)
                 Console.WriteLine(rec);
-            RequestReceived?.Invoke(rec);
         }
 
         /// <summary>
         /// The MP/IO replies. Paths (after the base path), as IobGeneric and MainForm build them with the default
         /// commands: /IOB (alive), /IOB/enabled/{cod}, /IOB/input/{cod}, /IOB/flog/{cod}, /IOB/{op}/{cod} for
-        /// getCurrODL, setCounter, getCounter, getCounterTCRec, setM2IOB, getOreCntr, and /IOB/sendRebootGateway,
+        /// getCurrODL, setCounter, getCounter, getCounterTCRec, setM2IOB, and /IOB/sendRebootGateway,
         /// /IOB/getIob2call with ?GWIP=.
         /// </summary>
         private string Answer(MpIoRequest rec)
@@ -388,7 +365,7 @@ namespace MPIOServer
                     case "getCounter":
                         return (counters.TryGetValue(rec.Code ?? "", out int c) ? c : StartCounter).ToString();
                     case "getCounterTCRec":
-                        return (countersTCRec.TryGetValue(rec.Code ?? "", out int t) ? t : StartCounterTCRec).ToString();
+                        return (counters.TryGetValue(rec.Code ?? "", out int t) ? t : StartCounterTCRec).ToString();
                     case "setCounter":
                         if (rec.Code != null && rec.Query.TryGetValue("counter", out string val) && int.TryParse(val, out int n))
                         {
@@ -396,8 +373,6 @@ namespace MPIOServer
                             return "OK";
                         }
                         return "KO";
-                    case "getOreCntr":
-                        return "0";
                     default:
                         // alive, input, flog, setM2IOB, sendRebootGateway and the rest
                         return "OK";

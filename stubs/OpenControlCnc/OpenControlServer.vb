@@ -42,22 +42,11 @@ Public Class OpenControlServer
         Me.Url = url
     End Sub
 
-    ''' <summary>Starts listening. While another process still holds the port, it retries for up to
-    ''' waitSeconds.</summary>
-    Public Sub Start(Optional waitSeconds As Integer = 30)
-        Dim until As Date = Date.Now.AddSeconds(waitSeconds)
-        Do
-            listener = New HttpListener
-            listener.Prefixes.Add(Url)
-            Try
-                listener.Start()
-                Exit Do
-            Catch ex As Exception When (TypeOf ex Is HttpListenerException OrElse TypeOf ex Is Sockets.SocketException) AndAlso
-                                       Date.Now < until
-                listener.Close()
-                Thread.Sleep(250)
-            End Try
-        Loop
+    ''' <summary>Starts listening.</summary>
+    Public Sub Start()
+        listener = New HttpListener
+        listener.Prefixes.Add(Url)
+        listener.Start()
         worker = New Thread(AddressOf Serve) With {.IsBackground = True, .Name = "OpenControlCnc"}
         worker.Start()
     End Sub

@@ -27,10 +27,7 @@ namespace S7.Net
     private static string loadedText;
     private static Dictionary<int, byte[]> dataBlocks = new Dictionary<int, byte[]>();
 
-    public CpuType CPU { get; private set; }
     public string IP { get; private set; }
-    public short Rack { get; private set; }
-    public short Slot { get; private set; }
 
     public bool IsConnected { get; private set; }
     public ErrorCode LastErrorCode { get; private set; }
@@ -38,10 +35,7 @@ namespace S7.Net
 
     public Plc(CpuType cpu, string ip, short rack, short slot)
     {
-      CPU = cpu;
       IP = ip;
-      Rack = rack;
-      Slot = slot;
       LastErrorString = "";
     }
 

@@ -1,6 +1,5 @@
 // Stand-in for the vendor library's plug-in framework, core, management, services and network pieces used by 005_TwinCAT.
 using System;
-using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Net;
@@ -36,26 +35,15 @@ namespace TwinCAT.PlugInFramework
         }
     }
 
-    /// <summary>The plug-ins a host registers by their service type.</summary>
+    /// <summary>The plug-ins a host registers by their service type; no host registers any here.</summary>
     public class ServiceContainer
     {
-        readonly Dictionary<Type, IPlugIn> _services = new Dictionary<Type, IPlugIn>();
-
         public static ServiceContainer Instance { get; } = new ServiceContainer();
-
-        public void AddService(Type type, IPlugIn plugIn)
-        {
-            lock (_services) _services[type] = plugIn;
-        }
-
-        public void RemoveService(Type type)
-        {
-            lock (_services) _services.Remove(type);
-        }
 
         public bool TryGetService(Type type, out IPlugIn plugIn)
         {
-            lock (_services) return _services.TryGetValue(type, out plugIn);
+            plugIn = null;
+            return false;
         }
     }
 }
@@ -133,25 +121,15 @@ namespace TwinCAT.Network
         bool TryGetAdapters(AmsNetId netId, out ReadOnlyNetworkAdapterCollection adapters);
     }
 
-    /// <summary>IP addresses of the adapters of known net ids, registered by the host.</summary>
+    /// <summary>IP addresses of the adapters of known net ids, registered by the host; no host registers any here.</summary>
     public class IPResolverService : IIPResolverService
     {
-        readonly Dictionary<AmsNetId, IPAddress[]> _adapters = new Dictionary<AmsNetId, IPAddress[]>();
-
         public static IIPResolverService Instance { get; } = new IPResolverService();
-
-        public void Register(AmsNetId netId, params IPAddress[] addresses)
-        {
-            lock (_adapters) _adapters[netId] = addresses;
-        }
 
         public bool TryGetAdapters(AmsNetId netId, out ReadOnlyNetworkAdapterCollection adapters)
         {
-            lock (_adapters)
-            {
-                adapters = _adapters.TryGetValue(netId, out var a) ? new ReadOnlyNetworkAdapterCollection(a) : null;
-                return adapters != null;
-            }
+            adapters = null;
+            return false;
         }
     }
 

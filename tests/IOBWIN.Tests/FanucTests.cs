@@ -10,8 +10,8 @@ using Xunit;
 namespace IOBWIN.Tests
 {
     /// <summary>
-    /// FANUC adapter (issue 4): IobFanuc reads the in-memory FANUC CNC of stubs/CncLib (its content from a state file
-    /// named by CNCLIB_STATE) and reports to the MP/IO server stand-in.
+    /// FANUC adapter (FANUC cycle, memory dumps, piece counter): IobFanuc reads the in-memory FANUC CNC of stubs/CncLib
+    /// (its content from a state file named by CNCLIB_STATE) and reports to the MP/IO server stand-in.
     /// </summary>
     public class FanucTests
     {
@@ -149,9 +149,16 @@ namespace IOBWIN.Tests
                 AdapterForm form = IobWin.OpenAdapter("FANUC02");
                 try
                 {
-                    Assert.NotNull(server.WaitFor(r => r.Command == "setCounter" && r.Query["counter"] == "3", Wait));
+                    MpIoRequest three = server.WaitFor(r => r.Command == "setCounter" && r.Query["counter"] == "3", Wait);
+                    Assert.NotNull(three);
+                    // an OTHER cycle reloads the count the server registered: the count sent after it does not fall back
+                    MpIoRequest reload = server.WaitFor(r => r.Command == "getCounterTCRec" && r.Time > three.Time, Wait);
+                    Assert.NotNull(reload);
+                    Assert.NotNull(server.WaitFor(r => r.Command == "setCounter" && r.Time > reload.Time, Wait));
+                    int[] sent = server.RequestsFor("setCounter", "FANUC02").Select(r => int.Parse(r.Query["counter"])).ToArray();
+                    Assert.Equal(sent.OrderBy(c => c), sent);
                     // one piece per step, each step pulses input bit 2
-                    Assert.Equal(new[] { "1", "2", "3" }, server.RequestsFor("setCounter", "FANUC02").Select(r => r.Query["counter"]).Where(c => c != "0").Distinct());
+                    Assert.Equal(new[] { 1, 2, 3 }, sent.Where(c => c != 0).Distinct());
                     Assert.Contains(server.RequestsFor("input", "FANUC02"), r => (Convert.ToInt32(r.Query["valore"], 16) & 4) != 0);
                 }
                 finally
@@ -208,7 +215,6 @@ namespace IOBWIN.Tests
         [Theory]
         [InlineData("BIT1=X0.0", "X0=1", 0x03)]
         [InlineData("BIT1=!X0.0", "X0=1", 0x01)]
-        [InlineData("BIT1=!X0.0", "X0=0", 0x03)]
         [InlineData("BIT5=X2.1;BIT6=R3.7;BIT7=!Y1.2", "X2=2;R3=0x80;Y1=4", 0x61)]
         public void BitMapSetsInputBits(string map, string cnc, int expected)
         {

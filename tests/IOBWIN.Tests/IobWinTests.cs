@@ -9,7 +9,8 @@ using Xunit;
 namespace IOBWIN.Tests
 {
     /// <summary>
-    /// Jobs of IOB-WIN (issue 3) and the rules they rest on, asserting on what the MP/IO server stand-in received.
+    /// Jobs of IOB-WIN (start-up, Check for Updates, Get IOB Assignments, DEMO cycle) and the rules they rest on,
+    /// asserting on what the MP/IO server stand-in received.
     /// </summary>
     public class IobWinTests
     {
@@ -120,6 +121,12 @@ namespace IOBWIN.Tests
                     Assert.Equal(new[] { "DEMO01", opened }, IobWin.OnUi(() => main.MdiChildren.OfType<AdapterForm>().Select(c => c.Text).ToArray()));
                     AdapterForm child = IobWin.OnUi(() => main.MdiChildren.OfType<AdapterForm>().Last());
                     Assert.True(IobWin.WaitUntil(() => child.dataMonitor_2.Contains("/IOB/input/" + opened + "?"), Wait));
+                    // the Window menu lists the open IOBs and brings the chosen one forward
+                    ToolStripMenuItem window = IobWin.OnUi(() => IobWin.Field<ToolStripMenuItem>(main, "windowToolStripMenuItem"));
+                    Assert.Equal(new[] { "&1 DEMO01", "&2 " + opened }, IobWin.OnUi(() => window.DropDownItems.Cast<ToolStripItem>().Select(i => i.Text).ToArray()));
+                    Assert.Same(child, IobWin.OnUi(() => main.ActiveMdiChild));
+                    IobWin.OnUi(() => window.DropDownItems[0].PerformClick());
+                    Assert.Same(IobWin.OnUi(() => main.MdiChildren.First()), IobWin.OnUi(() => main.ActiveMdiChild));
                 }
                 finally
                 {

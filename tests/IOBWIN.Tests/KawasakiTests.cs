@@ -9,8 +9,8 @@ using Xunit;
 namespace IOBWIN.Tests
 {
     /// <summary>
-    /// Kawasaki adapter (issue 6): IobKawasaki's start-up against the in-memory controller of stubs/KRcc (conf/KAWASAKI01.ini,
-    /// initial state KRcc.state: i_cicli 4711, cycle RUN, program default under execution).
+    /// Kawasaki adapter (KAWASAKI start-up): IobKawasaki's start-up against the in-memory controller of stubs/KRcc
+    /// (conf/KAWASAKI01.ini, initial state KRcc.state: i_cicli 4711, cycle RUN, program default under execution).
     /// </summary>
     public class KawasakiTests : IDisposable
     {
@@ -40,6 +40,7 @@ namespace IOBWIN.Tests
                 {
                     Controller robot = Controller.At("127.0.0.1");
                     Assert.NotNull(robot);
+                    Assert.Equal("where", robot.received[0]);
                     Assert.Contains("TYPE TASK (1004)", robot.received);
                     Assert.Contains("i_cicli=100", robot.received);
                     Assert.Equal(4711, robot.reals["i_cicli"]);
@@ -52,20 +53,12 @@ namespace IOBWIN.Tests
                     string saved = File.ReadAllText(SavedFile);
                     Assert.Contains(".PROGRAM default()", saved);
                     Assert.Contains("i_cicli = 4711", saved);
-
-                    string monitor = IobWin.OnUi(() => form.dataMonitor_3);
-                    Assert.Contains("JT1", monitor);
-                    Assert.Contains("Are you sure ?", monitor);
-                    Assert.Contains("Load data?", monitor);
                     Assert.Equal("Adapter Started!", IobWin.OnUi(() => IobWin.Field<System.Windows.Forms.ToolStripStatusLabel>(form, "lblStatus").Text));
                 }
                 finally
                 {
                     IobWin.Close(form);
                 }
-                string log = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "logs", "IOB-WIN_" + DateTime.Now.ToString("yyyy-MM-dd") + ".log");
-                using (var reader = new StreamReader(new FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)))
-                    Assert.Contains("|" + Code + "|IOB_WIN.IobGeneric|Load data?", reader.ReadToEnd());
             }
         }
 

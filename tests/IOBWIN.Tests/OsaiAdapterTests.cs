@@ -9,9 +9,9 @@ using Xunit;
 namespace IOBWIN.Tests
 {
     /// <summary>
-    /// OSAI adapter (issues 7 and 8): IobOSAI started from an AdapterForm with conf/OSAI01.ini (OSAI_CNDEX, in-memory CNC of
-    /// stubs/CndexLinkDotNet) and conf/OSAIOPEN01.ini (OSAI_OPEN, OPENcontrol SOAP stand-in of stubs/OpenControlCnc on
-    /// 127.0.0.1:8080); what the CNC holds must reach the MP/IO server stand-in as flog items.
+    /// OSAI adapters (OSAI_CNDEX and OSAI_OPEN cycles): IobOSAI started from an AdapterForm with conf/OSAI01.ini
+    /// (OSAI_CNDEX, in-memory CNC of stubs/CndexLinkDotNet) and conf/OSAIOPEN01.ini (OSAI_OPEN, OPENcontrol SOAP stand-in
+    /// of stubs/OpenControlCnc on 127.0.0.1:8080); what the CNC holds must reach the MP/IO server stand-in as flog items.
     /// </summary>
     public class OsaiAdapterTests
     {

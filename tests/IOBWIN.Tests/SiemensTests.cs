@@ -9,8 +9,9 @@ using Xunit;
 namespace IOBWIN.Tests
 {
     /// <summary>
-    /// Siemens adapters (issue 5): SIEMENS_TORRI reads the in-memory S7 PLC (stubs/S7.Net, its data blocks in the file
-    /// named by S7NET_PLC_FILE), SIEMENS runs as IobGeneric; asserting on what the MP/IO server stand-in received.
+    /// Siemens adapters (SIEMENS and SIEMENS_TORRI cycles): SIEMENS_TORRI reads the in-memory S7 PLC (stubs/S7.Net, its
+    /// data blocks in the file named by S7NET_PLC_FILE), SIEMENS runs as IobGeneric; asserting on what the MP/IO server
+    /// stand-in received.
     /// </summary>
     public class SiemensTests : IDisposable
     {

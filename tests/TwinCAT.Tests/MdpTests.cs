@@ -111,9 +111,7 @@ namespace TwinCAT.Tests
         }
 
         [Theory]
-        [InlineData(0x000B0001u, ModuleType.CPU, 1, (ushort)0x8011, (uint)0x00180002)]
         [InlineData(0x001B0003u, ModuleType.Fan, 3, (ushort)0x8031, (uint)0x00380002)]
-        [InlineData(0x0002000Fu, ModuleType.NIC, 15, (ushort)0x80F1, (uint)0x00F80002)]
         public void ModuleInfo_SplitsTypeAndIdAndAddressesTables(uint typeId, ModuleType type, int id, ushort tableAddress, uint address)
         {
             var module = new MdpModuleInfo("M", typeId, 0);

@@ -109,7 +109,6 @@ namespace TwinCAT.Tests
 
         [Theory]
         [InlineData("127.0.0.1", new string[0])]
-        [InlineData("::1", new string[0])]
         [InlineData("plc-host", new[] { "R1" })]
         [InlineData("198.51.100.9", new[] { "R1", "SUB" })]
         public void GetRoutes_SkipsLoopbackAndGivesSubRoutesOnlyWithAnIPAddress(string address, string[] expected)

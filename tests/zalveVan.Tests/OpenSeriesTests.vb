@@ -87,7 +87,7 @@ Public Class OpenSeriesTests
         p.Main = "PROGRAMS\P1.NC"
         p.Info("status") = "2" : p.Info("feedov") = "12550" : p.Info("speedov") = "9000" : p.Info("rapfeedov") = "5000"
         p.Info("progrspeed") = "1500" : p.Info("realfeed") = "321.5" : p.Info("actualtooloff") = "3"
-        p.Info("progrtool") = "7" : p.Info("actualtool") = "7"
+        p.Info("progrtool") = "7" : p.Info("actualtool") = "6"
 
         Assert.Equal("PROGRAMS\P1.NC", os.NcInfo1Open(Nothing).GetInfo.mainprogrname)
         Assert.Equal(2, os.GetMachineStatus())
@@ -97,7 +97,7 @@ Public Class OpenSeriesTests
         Assert.Equal(50US, os.GetRapidOverride())
         Assert.Equal(1500.0, os.GetProgrammedSpeed())
         Assert.Equal(321.5, os.GetActualFeed())
-        Assert.Equal(7.0, os.GetActualTool())
+        Assert.Equal(6.0, os.GetActualTool())
         Assert.Equal(3US, os.GetActualCorr())
         Dim data As New CndexLinkDotNet.Cndex.GETINFO1DATA
         Assert.True(os.NcInfo1(data))
