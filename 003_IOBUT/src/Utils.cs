@@ -646,7 +646,7 @@ namespace IOB_UT
             try
             {
                 result = File.ReadAllLines(file)
-                    .Select(l => l.Split(':'))
+                    .Select(l => l.Split(new[] { ':' }, 2))
                     .ToDictionary(a => a[0], a => a[1]);
 
                 numRecord = result.Count;
