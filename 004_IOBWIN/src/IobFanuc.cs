@@ -48,9 +48,9 @@ namespace IOB_WIN
             IniFile myIni = new IniFile(IOBConf.iniFileName);
 
             // These sizes replace the 2-byte arrays set at the declarations. A size of 0 is
-            // allowed and makes readSemafori skip that area, but decodeToBitmap and getOverrides
-            // then index past the end.
-            MemBlockG = new byte[myIni.ReadInteger("MEMORY", "AREAG_SIZE", 8)];
+            // allowed and makes readSemafori skip that area, but decodeToBitmap then indexes past
+            // the end. The G block is never smaller than 44 bytes.
+            MemBlockG = new byte[Math.Max(myIni.ReadInteger("MEMORY", "AREAG_SIZE", 8), 44)];
             MemBlockR = new byte[myIni.ReadInteger("MEMORY", "AREAR_SIZE", 8)];
             MemBlockX = new byte[myIni.ReadInteger("MEMORY", "AREAX_SIZE", 8)];
             MemBlockY = new byte[myIni.ReadInteger("MEMORY", "AREAY_SIZE", 8)];
@@ -700,8 +700,8 @@ namespace IOB_WIN
                     if (utils.CRB("recTime")) TimingData.addResult(currIobConf.codIOB, $"R{MemBlockG.Length}-G-AREA", stopwatch.ElapsedTicks);
                     stopwatch.Stop();
 
-                    // Byte 43 of the G area holds the mode code, so AREAG_SIZE must be at least
-                    // 44.
+                    // Byte 43 of the G area holds the mode code, so the G block is at least
+                    // 44 bytes long.
                     CNC_MODE currVal = decodeG43(MemBlockG[43]);
                     // verifico cambiamento valore
                     if (currVal != currMode)
@@ -824,7 +824,7 @@ namespace IOB_WIN
             if (utils.CRB("enableMode") && MemBlockG != null )
             {
                 // Bytes 30 and 12 of the G block are raw override values from the last processMode
-                // read. AREAG_SIZE must be at least 31 for these reads.
+                // read. The G block is always long enough for these reads.
                 overrideDict.Add("FEED_OVER", MemBlockG[30].ToString());
                 overrideDict.Add("RAPID_OVER", MemBlockG[12].ToString());
             }

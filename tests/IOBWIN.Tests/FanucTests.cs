@@ -135,6 +135,28 @@ namespace IOBWIN.Tests
             }
         }
 
+        /// <summary>The mode and overrides are read from the G area also when the INI leaves AREAG_SIZE at its default</summary>
+        [Fact]
+        public void ModeWithDefaultGAreaSize()
+        {
+            using (MpIoServer server = IobWin.StartServer())
+            using (Settings("enableContapezzi=False", "enableMode=True", "enableOverrides=True", "enableSysInfo=False", "enableDynData=False"))
+            using (IobWin.IobIni("FANUC02", Ini("").Replace("AREAG_SIZE=44\n", "")))
+            using (CncState("G43=3", "G30=120"))
+            {
+                AdapterForm form = IobWin.OpenAdapter("FANUC02");
+                try
+                {
+                    Assert.Equal("MEM", server.WaitFor(r => r.Command == "flog" && r.Code == "FANUC02" && r.Query["flux"] == "CNC_MODE", Wait)?.Query["valore"]);
+                    Assert.Equal("120", server.WaitFor(r => r.Command == "flog" && r.Code == "FANUC02" && r.Query["flux"] == "FEED_OVER", Wait)?.Query["valore"]);
+                }
+                finally
+                {
+                    IobWin.Close(form);
+                }
+            }
+        }
+
         [Theory]
         [InlineData("STD.PAR.6711", "PAR6711=3")]
         [InlineData("STD.D2000.DW", "D2000.DW=3")]
