@@ -791,14 +791,14 @@ namespace IOB_WIN
         private IPStatus testPingServer()
         {
             Ping ping = new Ping();
-            // If MPIP is not a plain IP address TryParse sets address to null rather than keeping
-            // Loopback, and Ping.Send then throws.
+            // If MPIP is not a plain IP address it is pinged as a host name.
             IPAddress address = IPAddress.Loopback;
-            IPAddress.TryParse(
-                currIobConf.serverData.MPIP.Replace("http://", "").Replace("https://", ""),
+            string host = currIobConf.serverData.MPIP.Replace("http://", "").Replace("https://", "");
+            bool isIp = IPAddress.TryParse(
+                host,
                 out address);
             int timeout = baseUtils.CRI("pingMsTimeout");
-            PingReply repl = ping.Send(address, timeout);
+            PingReply repl = isIp ? ping.Send(address, timeout) : ping.Send(host, timeout);
             return repl.Status;
         }
 

@@ -1,5 +1,5 @@
 // Stand-in for the iFactory MP/IO server that IOB-WIN (004_IOBWIN) reports to over plain HTTP GETs, and for the
-// update host that serves the AutoUpdater manifest. It listens on 127.0.0.1 only, answers the IOB URLs
+// update host that serves the AutoUpdater manifest. It listens on 127.0.0.1 (and as localhost), answers the IOB URLs
 // (OK to alive, enabled, input, flog, setCounter and the rest; the work order to getCurrODL; the count that
 // setCounter registered for the IOB to getCounter and getCounterTCRec; its own IOB code to getIob2call), serves
 // manifest.xml under /MAPO/IOB-WIN/{branch}/ on the update port, and records every request it gets.
@@ -109,6 +109,7 @@ namespace MPIOServer
         public void Start()
         {
             listener.Prefixes.Add(string.Format("http://127.0.0.1:{0}/", Port));
+            listener.Prefixes.Add(string.Format("http://localhost:{0}/", Port));
             listener.Start();
             worker = new Thread(() => Serve(listener)) { IsBackground = true, Name = "MpIoServer" };
             worker.Start();

@@ -194,6 +194,28 @@ namespace IOBWIN.Tests
         }
 
         /// <summary>
+        /// An IOB whose INI names the server by host name sends to it while it runs: the alive check pings the name.
+        /// </summary>
+        [Fact]
+        public void ServerNamedByHostNameGetsTheInput()
+        {
+            using (MpIoServer server = IobWin.StartServer())
+            using (IobWin.IobIni("DEMO03", "[IOB]\nTYPE=DEMO\n[SERVER]\nMPIP=localhost\n"))
+            {
+                AdapterForm form = IobWin.OpenAdapter("DEMO03");
+                try
+                {
+                    Assert.NotNull(server.WaitFor(r => r.Command == "alive", Wait));
+                    Assert.NotNull(server.WaitFor(r => r.Command == "input" && r.Code == "DEMO03", Wait));
+                }
+                finally
+                {
+                    IobWin.Close(form);
+                }
+            }
+        }
+
+        /// <summary>
         /// The send light: green when the server takes the data, yellow when it does not enable the IOB, red when it
         /// is down.
         /// </summary>
