@@ -58,11 +58,14 @@ namespace IOB_WIN
                     resDataArray = KAWASAKI_ref.command("TYPE $exe", 3000);
                 }
                 // Writes 100 to i_cicli, reads it back, then puts the old value back. If the first
-                // read fails it returns 0, and that 0 is what gets written back.
-                int currCountVal = pzCounter;
-                pzCounter = 100;
-                int currCountVal2 = pzCounter;
-                pzCounter = currCountVal;
+                // read is not a number, i_cicli is left untouched.
+                int currCountVal;
+                if (KAWASAKI_ref.IsConnected && int.TryParse(KAWASAKI_ref.command("TYPE i_cicli", 3000)[0].ToString().Replace("/n", "").Replace("/r", ""), out currCountVal))
+                {
+                    pzCounter = 100;
+                    int currCountVal2 = pzCounter;
+                    pzCounter = currCountVal;
+                }
 
                 saveProgram("prog", "default");
                 sendProgram("prog", "default");

@@ -62,6 +62,32 @@ namespace IOBWIN.Tests
             }
         }
 
+        [Fact]
+        public void StartLeavesACounterThatDoesNotReadAsANumberAlone()
+        {
+            string state = Path.GetTempFileName();
+            File.WriteAllText(state, ".STATE\ncycle = RUN\nexe = default\n.END\n");
+            using (MpIoServer server = IobWin.StartServer())
+            using (IobWin.Setting("DemoIn", "False"))
+            {
+                Environment.SetEnvironmentVariable("KRCC_STATE", state);
+                AdapterForm form = IobWin.OpenAdapter(Code);
+                try
+                {
+                    Controller robot = Controller.At("127.0.0.1");
+                    Assert.Contains("TYPE i_cicli", robot.received);
+                    Assert.DoesNotContain(robot.received, c => c.StartsWith("i_cicli="));
+                    Assert.False(robot.reals.ContainsKey("i_cicli"));
+                }
+                finally
+                {
+                    IobWin.Close(form);
+                    Environment.SetEnvironmentVariable("KRCC_STATE", null);
+                    File.Delete(state);
+                }
+            }
+        }
+
         [Theory]
         [InlineData(true, 4711)]   // "4711\r\n"
         [InlineData(false, 0)]     // undefined variable: the error reply is not a number
