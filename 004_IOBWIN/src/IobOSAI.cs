@@ -222,13 +222,12 @@ namespace IOB_WIN
                     // ping timing: attesa minima tra i controlli
                     lastPING = DateTime.Now;
                     Ping pingSender = new Ping();
-                    // If cncIpAddr does not parse, TryParse sets address to null rather than
-                    // keeping Loopback.
+                    // If cncIpAddr is not a plain IP address it is pinged as a host name.
                     IPAddress address = IPAddress.Loopback;
-                    IPAddress.TryParse(currIobConf.cncIpAddr, out address);
+                    bool isIp = IPAddress.TryParse(currIobConf.cncIpAddr, out address);
                     // The ping times out after 100 ms. A session is opened only when the ping
                     // succeeds.
-                    PingReply reply = pingSender.Send(address, 100);
+                    PingReply reply = isIp ? pingSender.Send(address, 100) : pingSender.Send(currIobConf.cncIpAddr, 100);
                     if (reply.Status == IPStatus.Success)
                     {
                         string szStatusConnection = "";
@@ -348,9 +347,8 @@ namespace IOB_WIN
                 B_input += 1;
             }
             string iNomeBit = "";
-            // Bits 2..32 are only added when BIT0..BIT7 are configured, and they are added again
-            // for each configured key. With two configured bits, "not manual" adds 16 twice,
-            // giving 32, which overlaps the value of the mode-9 bit.
+            // Bits 2..32 are only added when BIT0..BIT7 are configured, and they are added once
+            // whatever the number of configured keys.
             for (int i = 0; i < 8; i++)
             {
                 iNomeBit = string.Format("BIT{0}", i);
@@ -415,24 +413,27 @@ namespace IOB_WIN
                         }
 
                     }
-                    if (oData.mode_select == (int)selModeOsai.Manual && oData.status == (int)stOsai.Running)
-                    {
-                        B_input += 2;
-                    }
-                    if (oData.mode_select == 6)
-                    {
-                        B_input += 8;
-                    }
-                    if (oData.mode_select != (int)selModeOsai.Manual)
-                    {
-                        B_input += 16;
-                    }
-                    if (oData.mode_select == 9)
-                    {
-                        B_input += 32;
-                    }
                 }
 
+            }
+            if (signLUT.Count > 0)
+            {
+                if (oData.mode_select == (int)selModeOsai.Manual && oData.status == (int)stOsai.Running)
+                {
+                    B_input += 2;
+                }
+                if (oData.mode_select == 6)
+                {
+                    B_input += 8;
+                }
+                if (oData.mode_select != (int)selModeOsai.Manual)
+                {
+                    B_input += 16;
+                }
+                if (oData.mode_select == 9)
+                {
+                    B_input += 32;
+                }
             }
             if (verboseLog) lgInfo(string.Format("Trasformazione B_input: {0}", B_input));
 
@@ -493,7 +494,7 @@ namespace IOB_WIN
             {
                 try
                 {
-                    if (currIobConf.optPar.Count > 0 && currIobConf.optPar["PZCOUNT_MODE"] != "")
+                    if (currIobConf.optPar.Count > 0 && currIobConf.optPar.ContainsKey("PZCOUNT_MODE") && currIobConf.optPar["PZCOUNT_MODE"] != "")
                     {
                         string PZCOUNT_PATTERN = currIobConf.optPar["PZCOUNT_MODE"];
                         // Only the "STD.MEM.n" pattern is handled. Example: "STD.MEM.40" reads

@@ -79,6 +79,40 @@ namespace IOBWIN.Tests
             }
         }
 
+        /// <summary>With two [MEMORY] bits configured the mode bits are added once: connected 1 + mode 6 8 + not manual 16</summary>
+        [Fact]
+        public void CndexInputAddsTheModeBitsOnce()
+        {
+            string state = Path.GetTempFileName();
+            File.WriteAllText(state, "[NC]\nName=127.0.0.1\nBootPhase=4\nProcesses=1\n[Process1]\nstatus=2\nmode_select=6\n");
+            IDisposable[] settings = OsaiSettings();
+            try
+            {
+                Cndex.Load(state);
+                using (MpIoServer server = IobWin.StartServer())
+                using (IobWin.IobIni("OSAI02", "[IOB]\nTYPE=OSAI_CNDEX\n[CNC]\nIP=127.0.0.1\n[MEMORY]\nBIT0=X0.0\nBIT1=X0.1\n"))
+                {
+                    AdapterForm form = IobWin.OpenAdapter("OSAI02");
+                    try
+                    {
+                        MpIoRequest input = server.WaitFor(q => q.Command == "input" && q.Code == "OSAI02", Wait);
+                        Assert.Equal("19", input?.Query["valore"]);
+                    }
+                    finally
+                    {
+                        IobWin.Close(form);
+                    }
+                }
+            }
+            finally
+            {
+                foreach (IDisposable s in settings)
+                    s.Dispose();
+                Cndex.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Cndex.ini"));
+                File.Delete(state);
+            }
+        }
+
         [Fact]
         public void OpenControlAdapterSendsStatusModeProgramOverridesAndPieceCount()
         {
