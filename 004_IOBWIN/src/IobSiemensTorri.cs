@@ -225,13 +225,22 @@ namespace IOB_WIN
         {
           lgError(exc, "Errore in parse parametri da IOBConf");
         }
+        // creo oggetto PLC anche senza risposta al ping, la connessione verrà tentata in seguito
+        try
+        {
+          currPLC = new S7.Net.Plc(parametri.tipoCpu, parametri.ipAdrr, parametri.rack, parametri.slot);
+        }
+        catch (Exception exc)
+        {
+          lgError(exc, "Errore in creazione PLC S7+");
+        }
         // provo a verificare stato connessione
         if (testPing() == IPStatus.Success)
         {
           try
           {
-            // The Plc object is created only when the ping succeeds. If the ping fails, currPLC
-            // stays null and needRefresh stays true, and later uses of currPLC will fail.
+            // The Plc object is created again when the ping succeeds. If the ping fails,
+            // needRefresh stays true and the connection is attempted later by tryConnect.
             currPLC = new S7.Net.Plc(parametri.tipoCpu, parametri.ipAdrr, parametri.rack, parametri.slot);
             if (baseUtils.CRB("verbose")) lgInfo("SIEMENS-TORRI: tryDisconnect");
             tryDisconnect();
