@@ -38,9 +38,10 @@ namespace TwinCAT.Mdp
         {
             T value = default(T);
             
-            // The error code is discarded, so a failed read returns default(T), such as 0 or null,
-            // instead of throwing.
-            TryReadValue(moduleTableAddress, tableIndex, out value);
+            // A failed read throws with its error code instead of returning default(T).
+            AdsErrorCode result = TryReadValue(moduleTableAddress, tableIndex, out value);
+            if (result != AdsErrorCode.NoError)
+                throw new AdsErrorException("Reading the module value failed.", result);
             return value;
         }
 
