@@ -25,7 +25,7 @@ namespace TwinCAT.Mdp
             /// <summary>
             /// Size comes from the parameter's type unless another parameter is named as its
             /// length, in which case that parameter's current value is used, so the length argument
-            /// must be passed as a value castable to int.
+            /// must be passed as a value convertible to int.
             /// </summary>
             private int getParameterSize(MdpRpcMethodParameter para, RpcMethodParameterCollection parameters, object[] parameterValues)
             {
@@ -38,7 +38,7 @@ namespace TwinCAT.Mdp
                     int lenthIndex = parameters.IndexOf(lengthPara);
                     // Example: a string parameter whose length parameter holds 12 is marshalled
                     // into 12 bytes regardless of its type size.
-                    size = (int)parameterValues[lenthIndex];
+                    size = Convert.ToInt32(parameterValues[lenthIndex]);
                 }
                 return size;
             }
