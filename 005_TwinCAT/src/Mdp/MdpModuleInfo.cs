@@ -94,9 +94,8 @@ namespace TwinCAT.Mdp
 
         public ushort GetPropertiesAddress(int index)
         {
-            // Properties tables live in area 128; after the shift to bit 12 only its low 4 bits
-            // survive the ushort cast.
-            return this.GetTableAddress((byte)128, (byte)index);
+            // Properties tables live in area 0x8, which fills bits 12 to 15 of the table address.
+            return this.GetTableAddress((byte)0x8, (byte)index);
         }
     }
 }
