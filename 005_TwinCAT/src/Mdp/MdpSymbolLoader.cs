@@ -390,7 +390,8 @@ namespace TwinCAT.Mdp
 
                 // If "cat" is missing or unknown, the category stays Primitive from the default
                 // above.
-                Enum.TryParse(typeNode.GetAttribute("cat"), out category);
+                if (!Enum.TryParse(typeNode.GetAttribute("cat"), out category))
+                    category = DataTypeCategory.Primitive;
 
                 if (category == DataTypeCategory.Primitive)
                 {
@@ -403,7 +404,8 @@ namespace TwinCAT.Mdp
                     AdsDatatypeId adsDatatypeID = AdsDatatypeId.ADST_BIGTYPE;
                     // Defaults to ADST_BIGTYPE when "dataTypeId" is missing or not an
                     // AdsDatatypeId name.
-                    Enum.TryParse(typeNode.GetAttribute("dataTypeId"), out adsDatatypeID);
+                    if (!Enum.TryParse(typeNode.GetAttribute("dataTypeId"), out adsDatatypeID))
+                        adsDatatypeID = AdsDatatypeId.ADST_BIGTYPE;
 
                     if (typeNode.GetAttribute("size") != string.Empty)
                         int.TryParse(typeNode.GetAttribute("size"), out size);
