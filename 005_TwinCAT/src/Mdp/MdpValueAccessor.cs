@@ -38,10 +38,27 @@ namespace TwinCAT.Mdp
 
       int subIndex = ArrayIndexConverter.IndicesToSubIndex(indices, (IArrayType)arrayInstance.DataType);
 
-      // Returns the computed subindex as bytes, not the element read from the device.
-      value = PrimitiveTypeConverter.Default.Marshal(subIndex);
+      int result = -1;
+      int readBytes = -1;
+      value = null;
 
-      return 0;
+      MdpSymbol tableSymbol = ((MdpValueFactory)this.ValueFactory).GetTableInstance(arrayInstance);
+      MdpSymbol moduleSymbol = ((MdpValueFactory)this.ValueFactory).GetModuleInstance(arrayInstance);
+
+      if (tableSymbol != null && moduleSymbol != null)
+      {
+        MdpTableArrayType tableDataType = (MdpTableArrayType)tableSymbol.DataType;
+        MdpModuleStructType moduleDataType = (MdpModuleStructType)moduleSymbol.DataType;
+
+        ushort tableAddress = ((MdpValueFactory)this.ValueFactory).Modules.Single(module => module.Type == moduleDataType.ModuleType).GetTableAddress(tableDataType.AreaCode, tableDataType.TableId);
+
+        MdpAccessorReader reader = new MdpAccessorReader((MdpSession)session);
+
+        // Reads the single element from the device; subindex 0 holds the count, so element n is at n + 1.
+        result = (int)reader.TryReadValue(tableAddress, (ushort)(subIndex + 1), (MdpDataType)elementType, out value, out readBytes);
+      }
+
+      return result;
     }
 
     public override int TryReadValue(ISymbol symbol, out byte[] value, out DateTime utcReadTime)
