@@ -82,7 +82,7 @@ namespace TwinCAT.Ads.Wcf
                 TcAdsClient cachedAdsClient = adsClientCache[i];
                 if (netId.Equals(String.Empty))
                 {
-                    if (cachedAdsClient.IsConnected && cachedAdsClient.IsLocal)
+                    if (cachedAdsClient.IsConnected && cachedAdsClient.IsLocal && cachedAdsClient.ServerPort == port)
                     {
                         adsClient = cachedAdsClient;
                         return true;
@@ -200,12 +200,18 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                int variableHandle = adsClient.CreateVariableHandle(variableName);
-                data = new byte[length];
-                adsClient.Read(variableHandle, new AdsStream(data));
-                adsClient.DeleteVariableHandle(variableHandle);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    int variableHandle = adsClient.CreateVariableHandle(variableName);
+                    data = new byte[length];
+                    adsClient.Read(variableHandle, new AdsStream(data));
+                    adsClient.DeleteVariableHandle(variableHandle);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -244,10 +250,16 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                data = new byte[length];
-                adsClient.Read(indexGroup, indexOffset, new AdsStream(data));
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    data = new byte[length];
+                    adsClient.Read(indexGroup, indexOffset, new AdsStream(data));
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -286,10 +298,16 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                data = new byte[length];
-                adsClient.Read(indexGroup, indexOffset, new AdsStream(data));
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    data = new byte[length];
+                    adsClient.Read(indexGroup, indexOffset, new AdsStream(data));
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -320,15 +338,21 @@ namespace TwinCAT.Ads.Wcf
             try
             {
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                TwinCAT.Ads.DeviceInfo adsDeviceInfo = adsClient.ReadDeviceInfo();
-                AdsVersion version = new AdsVersion();
-                version.Build = adsDeviceInfo.Version.Build;
-                version.Revision = adsDeviceInfo.Version.Revision;
-                version.Version = adsDeviceInfo.Version.Version;
-                deviceInfo.Name = adsDeviceInfo.Name;
-                deviceInfo.Version = version;
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    TwinCAT.Ads.DeviceInfo adsDeviceInfo = adsClient.ReadDeviceInfo();
+                    AdsVersion version = new AdsVersion();
+                    version.Build = adsDeviceInfo.Version.Build;
+                    version.Revision = adsDeviceInfo.Version.Revision;
+                    version.Version = adsDeviceInfo.Version.Version;
+                    deviceInfo.Name = adsDeviceInfo.Name;
+                    deviceInfo.Version = version;
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -359,11 +383,17 @@ namespace TwinCAT.Ads.Wcf
             try
             {
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                TwinCAT.Ads.StateInfo adsStateInfo = adsClient.ReadState();
-                stateInfo.AdsState = (AdsState)adsStateInfo.AdsState;
-                stateInfo.DeviceState = adsStateInfo.DeviceState;
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    TwinCAT.Ads.StateInfo adsStateInfo = adsClient.ReadState();
+                    stateInfo.AdsState = (AdsState)adsStateInfo.AdsState;
+                    stateInfo.DeviceState = adsStateInfo.DeviceState;
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -408,10 +438,16 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                data = new byte[rdLength];
-                adsClient.ReadWrite(indexGroup, indexOffset, new AdsStream(data), new AdsStream(wrbuffer));
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    data = new byte[rdLength];
+                    adsClient.ReadWrite(indexGroup, indexOffset, new AdsStream(data), new AdsStream(wrbuffer));
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -456,10 +492,16 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                data = new byte[rdLength];
-                adsClient.ReadWrite(indexGroup, indexOffset, new AdsStream(data), new AdsStream(wrbuffer));
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    data = new byte[rdLength];
+                    adsClient.ReadWrite(indexGroup, indexOffset, new AdsStream(data), new AdsStream(wrbuffer));
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -506,10 +548,16 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                data = new byte[rdLength];
-                adsClient.ReadWrite(indexGroup, indexOffset, new AdsStream(data), 0, rdLength, new AdsStream(wrbuffer), wrOffset, wrLength);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    data = new byte[rdLength];
+                    adsClient.ReadWrite(indexGroup, indexOffset, new AdsStream(data), 0, rdLength, new AdsStream(wrbuffer), wrOffset, wrLength);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -556,10 +604,16 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                data = new byte[rdLength];
-                adsClient.ReadWrite(indexGroup, indexOffset, new AdsStream(data), 0, rdLength, new AdsStream(wrbuffer), wrOffset, wrLength);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    data = new byte[rdLength];
+                    adsClient.ReadWrite(indexGroup, indexOffset, new AdsStream(data), 0, rdLength, new AdsStream(wrbuffer), wrOffset, wrLength);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -600,11 +654,17 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                int variableHandle = adsClient.CreateVariableHandle(variableName);
-                adsClient.Write(variableHandle, new AdsStream(buffer));
-                adsClient.DeleteVariableHandle(variableHandle);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    int variableHandle = adsClient.CreateVariableHandle(variableName);
+                    adsClient.Write(variableHandle, new AdsStream(buffer));
+                    adsClient.DeleteVariableHandle(variableHandle);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -640,9 +700,15 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                adsClient.Write(indexGroup, indexOffset, new AdsStream(buffer));
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    adsClient.Write(indexGroup, indexOffset, new AdsStream(buffer));
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -678,9 +744,15 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                adsClient.Write(indexGroup, indexOffset, new AdsStream(buffer));
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    adsClient.Write(indexGroup, indexOffset, new AdsStream(buffer));
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -722,11 +794,17 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                int variableHandle = adsClient.CreateVariableHandle(variableName);
-                adsClient.Write(variableHandle, new AdsStream(buffer), offset, length);
-                adsClient.DeleteVariableHandle(variableHandle);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    int variableHandle = adsClient.CreateVariableHandle(variableName);
+                    adsClient.Write(variableHandle, new AdsStream(buffer), offset, length);
+                    adsClient.DeleteVariableHandle(variableHandle);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -764,9 +842,15 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                adsClient.Write(indexGroup, indexOffset, new AdsStream(buffer), offset, length);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    adsClient.Write(indexGroup, indexOffset, new AdsStream(buffer), offset, length);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -804,9 +888,15 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                adsClient.Write(indexGroup, indexOffset, new AdsStream(buffer), offset, length);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    adsClient.Write(indexGroup, indexOffset, new AdsStream(buffer), offset, length);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -836,9 +926,15 @@ namespace TwinCAT.Ads.Wcf
             try
             {
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                adsClient.Write(indexGroup, indexOffset);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    adsClient.Write(indexGroup, indexOffset);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -868,9 +964,15 @@ namespace TwinCAT.Ads.Wcf
             try
             {
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                adsClient.Write(indexGroup, indexOffset);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    adsClient.Write(indexGroup, indexOffset);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -899,12 +1001,18 @@ namespace TwinCAT.Ads.Wcf
             try
             {
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                TwinCAT.Ads.StateInfo adsStateInfo = new TwinCAT.Ads.StateInfo();
-                adsStateInfo.AdsState = (TwinCAT.Ads.AdsState)stateInfo.AdsState;
-                adsStateInfo.DeviceState = stateInfo.DeviceState;
-                adsClient.WriteControl(adsStateInfo);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    TwinCAT.Ads.StateInfo adsStateInfo = new TwinCAT.Ads.StateInfo();
+                    adsStateInfo.AdsState = (TwinCAT.Ads.AdsState)stateInfo.AdsState;
+                    adsStateInfo.DeviceState = stateInfo.DeviceState;
+                    adsClient.WriteControl(adsStateInfo);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
@@ -941,12 +1049,18 @@ namespace TwinCAT.Ads.Wcf
                     throw new FaultException<ArgumentErrorFault>(new ArgumentErrorFault(textMessage), textMessage, new FaultCode("ArgumentErrorFault"));
                 }
                 TcAdsClient adsClient = new TcAdsClient();
-                adsClient.Connect(netId, port);
-                TwinCAT.Ads.StateInfo adsStateInfo = new TwinCAT.Ads.StateInfo();
-                adsStateInfo.AdsState = (TwinCAT.Ads.AdsState)stateInfo.AdsState;
-                adsStateInfo.DeviceState = stateInfo.DeviceState;
-                adsClient.WriteControl(adsStateInfo, new AdsStream(buffer), offset, length);
-                adsClient.Dispose();
+                try
+                {
+                    adsClient.Connect(netId, port);
+                    TwinCAT.Ads.StateInfo adsStateInfo = new TwinCAT.Ads.StateInfo();
+                    adsStateInfo.AdsState = (TwinCAT.Ads.AdsState)stateInfo.AdsState;
+                    adsStateInfo.DeviceState = stateInfo.DeviceState;
+                    adsClient.WriteControl(adsStateInfo, new AdsStream(buffer), offset, length);
+                }
+                finally
+                {
+                    adsClient.Dispose();
+                }
             }
             catch (Exception ex)
             {
