@@ -261,13 +261,12 @@ namespace IOB_WIN
                     lastPING = DateTime.Now;
 
                     Ping p = new Ping();
-                    // If the address text does not parse, TryParse sets addressToLookup to null
-                    // and the Loopback default is not kept. Send would then throw.
+                    // If the address text is not a plain IP address it is pinged as a host name.
                     IPAddress addressToLookup = IPAddress.Loopback;
-                    IPAddress.TryParse(currIobConf.cncIpAddr, out addressToLookup);
+                    bool isIp = IPAddress.TryParse(currIobConf.cncIpAddr, out addressToLookup);
                     // The ping has a 100 ms timeout, so a host that does not answer costs little
                     // time before the next attempt.
-                    PingReply reply = p.Send(addressToLookup, 100);
+                    PingReply reply = isIp ? p.Send(addressToLookup, 100) : p.Send(currIobConf.cncIpAddr, 100);
                     if (reply.Status == IPStatus.Success)
                     {
 

@@ -178,11 +178,10 @@ namespace IOB_WIN
     {
       Ping pingSender = new Ping();
       System.Net.IPAddress myAddr = System.Net.IPAddress.Loopback;
-      // If the address cannot be parsed, TryParse sets myAddr to null instead of keeping Loopback,
-      // so Send is called with a null address.
-      System.Net.IPAddress.TryParse(parametri.ipAdrr, out myAddr);
+      // If the address is not a plain IP address it is pinged as a host name.
+      bool isIp = System.Net.IPAddress.TryParse(parametri.ipAdrr, out myAddr);
       int pingTimeout = parametri.pingMsTimeout;
-      PingReply reply = pingSender.Send(myAddr, pingTimeout);
+      PingReply reply = isIp ? pingSender.Send(myAddr, pingTimeout) : pingSender.Send(parametri.ipAdrr, pingTimeout);
       return reply.Status;
     }
 

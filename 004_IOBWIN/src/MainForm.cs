@@ -159,9 +159,9 @@ namespace IOB_WIN
         {
             Ping answ = new Ping();
             IPAddress currAddr = IPAddress.Loopback;
-            IPAddress.TryParse(MPIP, out currAddr);
+            bool isIp = IPAddress.TryParse(MPIP, out currAddr);
             // faccio un ping a 100ms di timeout...
-            return answ.Send(currAddr, 100).Status;
+            return (isIp ? answ.Send(currAddr, 100) : answ.Send(MPIP, 100)).Status;
         }
 
         /// <summary>
@@ -283,12 +283,7 @@ namespace IOB_WIN
                 bool answ = false;
                 if (MPIP != "")
                 {
-                    IPAddress currAddr = IPAddress.Loopback;
-                    IPAddress.TryParse(MPIP, out currAddr);
-                    if (currAddr != IPAddress.Loopback)
-                    {
-                        answ = baseUtils.pingAddress(currAddr);
-                    }
+                    answ = testPingServer() == IPStatus.Success;
                 }
                 return answ;
             }
