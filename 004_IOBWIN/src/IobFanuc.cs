@@ -608,7 +608,7 @@ namespace IOB_WIN
                 try
                 {
                     // includo leggere lastPartsCountCNC_Mem_Area...
-                    if (currIobConf.optPar.Count > 0 && currIobConf.optPar["PZCOUNT_MODE"] != "")
+                    if (currIobConf.optPar.Count > 0 && currIobConf.optPar.ContainsKey("PZCOUNT_MODE") && currIobConf.optPar["PZCOUNT_MODE"] != "")
                     {
                         string valMemDef = currIobConf.optPar["PZCOUNT_MODE"];
                         if (valMemDef.StartsWith("STD"))

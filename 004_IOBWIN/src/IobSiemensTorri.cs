@@ -452,7 +452,7 @@ namespace IOB_WIN
       {
         try
         {
-          if (currIobConf.optPar.Count > 0 && currIobConf.optPar["PZCOUNT_MODE"] != "")
+          if (currIobConf.optPar.Count > 0 && currIobConf.optPar.ContainsKey("PZCOUNT_MODE") && currIobConf.optPar["PZCOUNT_MODE"] != "")
           {
             string locStr = currIobConf.optPar["PZCOUNT_MODE"];
             if (locStr.StartsWith("STD"))
