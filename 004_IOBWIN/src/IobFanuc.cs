@@ -261,12 +261,10 @@ namespace IOB_WIN
                     lastPING = DateTime.Now;
 
                     Ping p = new Ping();
-                    // If the address text is not a plain IP address it is pinged as a host name.
-                    IPAddress addressToLookup = IPAddress.Loopback;
-                    bool isIp = IPAddress.TryParse(currIobConf.cncIpAddr, out addressToLookup);
+                    // The address may be an IP address or a host name.
                     // The ping has a 100 ms timeout, so a host that does not answer costs little
                     // time before the next attempt.
-                    PingReply reply = isIp ? p.Send(addressToLookup, 100) : p.Send(currIobConf.cncIpAddr, 100);
+                    PingReply reply = p.Send(currIobConf.cncIpAddr, 100);
                     if (reply.Status == IPStatus.Success)
                     {
 

@@ -791,14 +791,10 @@ namespace IOB_WIN
         private IPStatus testPingServer()
         {
             Ping ping = new Ping();
-            // If MPIP is not a plain IP address it is pinged as a host name.
-            IPAddress address = IPAddress.Loopback;
+            // MPIP may be an IP address or a host name.
             string host = currIobConf.serverData.MPIP.Replace("http://", "").Replace("https://", "");
-            bool isIp = IPAddress.TryParse(
-                host,
-                out address);
             int timeout = baseUtils.CRI("pingMsTimeout");
-            PingReply repl = isIp ? ping.Send(address, timeout) : ping.Send(host, timeout);
+            PingReply repl = ping.Send(host, timeout);
             return repl.Status;
         }
 

@@ -222,12 +222,10 @@ namespace IOB_WIN
                     // ping timing: attesa minima tra i controlli
                     lastPING = DateTime.Now;
                     Ping pingSender = new Ping();
-                    // If cncIpAddr is not a plain IP address it is pinged as a host name.
-                    IPAddress address = IPAddress.Loopback;
-                    bool isIp = IPAddress.TryParse(currIobConf.cncIpAddr, out address);
+                    // cncIpAddr may be an IP address or a host name.
                     // The ping times out after 100 ms. A session is opened only when the ping
                     // succeeds.
-                    PingReply reply = isIp ? pingSender.Send(address, 100) : pingSender.Send(currIobConf.cncIpAddr, 100);
+                    PingReply reply = pingSender.Send(currIobConf.cncIpAddr, 100);
                     if (reply.Status == IPStatus.Success)
                     {
                         string szStatusConnection = "";

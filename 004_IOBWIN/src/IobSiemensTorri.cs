@@ -177,11 +177,9 @@ namespace IOB_WIN
     private IPStatus testPing()
     {
       Ping pingSender = new Ping();
-      System.Net.IPAddress myAddr = System.Net.IPAddress.Loopback;
-      // If the address is not a plain IP address it is pinged as a host name.
-      bool isIp = System.Net.IPAddress.TryParse(parametri.ipAdrr, out myAddr);
+      // The address may be an IP address or a host name.
       int pingTimeout = parametri.pingMsTimeout;
-      PingReply reply = isIp ? pingSender.Send(myAddr, pingTimeout) : pingSender.Send(parametri.ipAdrr, pingTimeout);
+      PingReply reply = pingSender.Send(parametri.ipAdrr, pingTimeout);
       return reply.Status;
     }
 

@@ -158,10 +158,8 @@ namespace IOB_WIN
         private IPStatus testPingServer()
         {
             Ping answ = new Ping();
-            IPAddress currAddr = IPAddress.Loopback;
-            bool isIp = IPAddress.TryParse(MPIP, out currAddr);
-            // faccio un ping a 100ms di timeout...
-            return (isIp ? answ.Send(currAddr, 100) : answ.Send(MPIP, 100)).Status;
+            // faccio un ping a 100ms di timeout (MPIP: indirizzo IP o nome host)...
+            return answ.Send(MPIP, 100).Status;
         }
 
         /// <summary>
