@@ -824,7 +824,7 @@ Public Class ComCNOsai
                 ErrMsg = "Error on reading MW variable" + vbCrLf + what_happened()
                 Return 9999
             Else
-                Return nBufRead(0)
+                Return CUShort(nBufRead(0) And &HFFFF)
             End If
         Else
             Return 1
@@ -1264,7 +1264,9 @@ Public Class ComCNOsai
 
             ' A missing key makes OpenSubKey return Nothing, and a key with no subkeys leaves vers
             ' empty. Both end in the Catch below and return False.
-            vers = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\OSAI\WinNBI").GetSubKeyNames()
+            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\OSAI\WinNBI")
+                vers = key.GetSubKeyNames()
+            End Using
             'we asume that the first key is the last version
             'should restrict only to last if more than one version
 
@@ -1281,8 +1283,8 @@ Public Class ComCNOsai
             End If
 
             ' Turns a two-digit minor such as "3.05" into "3.0.5", because System.Version would
-            ' read "3.05" as major 3, minor 5, which compares above 3.1.1. Only the first name is
-            ' rewritten; the loop parses the others as they are.
+            ' read "3.05" as major 3, minor 5, which compares above 3.1.1. The loop applies the
+            ' same rewrite to the other names.
             If (vers(0).Substring(0, 3) = "3.0") And (vers(0).Substring(3, 1) <> ".") Then
                 vers(0) = Replace(vers(0), "3.0", "3.0.")
 
@@ -1291,7 +1293,11 @@ Public Class ComCNOsai
             For Each current As String In vers
                 ' A name that System.Version cannot parse throws here and makes the whole call
                 ' return False, even if an earlier name already matched.
-                If New System.Version(current) >= ver Then
+                Dim cur As String = current
+                If (cur.Length >= 4) AndAlso (cur.Substring(0, 3) = "3.0") AndAlso (cur.Substring(3, 1) <> ".") Then
+                    cur = Replace(cur, "3.0", "3.0.")
+                End If
+                If New System.Version(cur) >= ver Then
                     DotNet = True
                 End If
                 found_version = True
@@ -1311,7 +1317,9 @@ Public Class ComCNOsai
     Public Shared Function GetWinnbi_version() As String
         Try
             Dim versions() As String
-            versions = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\OSAI\WinNBI").GetSubKeyNames()
+            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\OSAI\WinNBI")
+                versions = key.GetSubKeyNames()
+            End Using
 
             If versions(0) = "3.05" Then
                 versions(0) = "3.0.5"

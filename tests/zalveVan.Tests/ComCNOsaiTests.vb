@@ -92,6 +92,7 @@ Public Class ComCNOsaiTests
         Assert.True(cn.WriteSCVar(2, 5, "HELLO WORLD"))
         Assert.Equal("HELLO", cn.ReadSCVar(2, 20))
         Assert.Equal(1234US, cn.ReadVarMW(Var(3)))
+        Assert.Equal(65534US, cn.ReadVarMW(Var(4)))
         Dim values(1) As Short
         Assert.True(cn.ReadMultipleVarMW(3, values, 2))
         Assert.Equal({1234S, -2S}, values)
