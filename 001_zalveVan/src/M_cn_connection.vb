@@ -120,6 +120,7 @@ Module M_cn_connection
                         ret = CnOsai.ReadShortVar(CNvar, 1)
                     Catch ex As Exception
                         MsgBox(ex.Message, MsgBoxStyle.OkOnly, "check connection ")
+                        ret = -9999
                     End Try
                     ' -9999 is the value treated as a failed read; any other value ends the loop
                     ' as success.
