@@ -591,7 +591,7 @@ namespace IOB_WIN
         {
             get
             {
-                string nomeBranch = $"http://updates.example:8083/MAPO/IOB-WIN/{branchName}/manifest.xml";
+                string nomeBranch = $"https://updates.example:8083/MAPO/IOB-WIN/{branchName}/manifest.xml";
                 return nomeBranch;
             }
         }

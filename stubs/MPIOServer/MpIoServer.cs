@@ -2,7 +2,8 @@
 // update host that serves the AutoUpdater manifest. It listens on 127.0.0.1 (and as localhost), answers the IOB URLs
 // (OK to alive, enabled, input, flog, setCounter and the rest; the work order to getCurrODL; the count that
 // setCounter registered for the IOB to getCounter and getCounterTCRec; its own IOB code to getIob2call), serves
-// manifest.xml under /MAPO/IOB-WIN/{branch}/ on the update port, and records every request it gets.
+// manifest.xml under /MAPO/IOB-WIN/{branch}/ over HTTPS on the update port (certificate {port}.cer and .pvk in
+// ~/.config/.mono/httplistener, as the README makes them), and records every request it gets.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -115,11 +116,11 @@ namespace MPIOServer
             worker.Start();
             if (UpdatePort > 0)
             {
-                updateListener.Prefixes.Add(string.Format("http://127.0.0.1:{0}/", UpdatePort));
+                updateListener.Prefixes.Add(string.Format("https://127.0.0.1:{0}/", UpdatePort));
                 // the update host name answers too when it points at this machine (hosts entry)
                 if (UpdateHostIsLocal())
                 {
-                    updateListener.Prefixes.Add(string.Format("http://{0}:{1}/", UpdateHost, UpdatePort));
+                    updateListener.Prefixes.Add(string.Format("https://{0}:{1}/", UpdateHost, UpdatePort));
                 }
                 try
                 {
@@ -394,7 +395,7 @@ namespace MPIOServer
                 string host = req.Url.Host;
                 return "<?xml version=\"1.0\" encoding=\"UTF-8\"?>\n<item>\n" +
                        string.Format("  <version>{0}</version>\n", UpdateVersion) +
-                       string.Format("  <url>http://{0}:{1}/MAPO/IOB-WIN/{2}/IOB-WIN.zip</url>\n", host, UpdatePort, parts[2]) +
+                       string.Format("  <url>https://{0}:{1}/MAPO/IOB-WIN/{2}/IOB-WIN.zip</url>\n", host, UpdatePort, parts[2]) +
                        "  <mandatory>false</mandatory>\n</item>\n";
             }
             rec.Command = path;
