@@ -43,6 +43,7 @@ Public Class Open_Series
                 O_BootPhaseEnquiry(PhaseCN, ErrClass, ErrNum)
             Catch Ecc As Exception
                 MsgBox("Controllo non connesso !!!" & vbCrLf & Ecc.Message)
+                PhaseCN = 0
             End Try
 
             ' Only boot phase 4 counts as connected. Any other phase leaves Connected False and
@@ -341,8 +342,8 @@ Public Class Open_Series
     End Function
 
     Public Overrides Function WriteDoubleVar(ByVal szVar As ComCNOsai.stVAR, ByVal dValue As Double, Optional ByVal nProcess As Integer = 1) As Boolean
-        Dim Osaiw As New OpenControl.WriteVarWord
-        Dim Osaiwr As OpenControl.WriteVarWordR
+        Dim Osaiw As New OpenControl.WriteVarDouble
+        Dim Osaiwr As OpenControl.WriteVarDoubleR
         Dim nValues(0) As Double
 
         '/* Salva i valori da scrivere */
@@ -356,9 +357,9 @@ Public Class Open_Series
             Osaiw.NumVar = 1
             Osaiw.Process = nProcess
             Osaiw.Index = szVar.nAddress
-            Osaiw.Value = New UShort(0) {}
-            Osaiw.Value(0) = CUShort(nValues(0))
-            Osaiwr = OsaiServer.WriteVarWord(Osaiw)
+            Osaiw.Value = New Double(0) {}
+            Osaiw.Value(0) = nValues(0)
+            Osaiwr = OsaiServer.WriteVarDouble(Osaiw)
 
             If ((Osaiwr.retval <= 0)) Then
                 ErrClass = Osaiwr.ErrClass

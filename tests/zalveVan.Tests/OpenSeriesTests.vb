@@ -54,6 +54,28 @@ Public Class OpenSeriesTests
     End Sub
 
     <Fact>
+    Public Sub OpenSession_AgainWithTheCncUnreachable_IsNotConnected()
+        os.NomeCn = "127.0.0.2"
+        ' the message boxes of the failed enquiry and of the boot phase are closed as they open
+        Dim open As Boolean = True
+        Dim closer As New Threading.Thread(
+            Sub()
+                While open
+                    For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                        f.BeginInvoke(New Action(AddressOf f.Close))
+                    Next
+                    Threading.Thread.Sleep(100)
+                End While
+            End Sub) With {.IsBackground = True}
+        closer.Start()
+        Try
+            Assert.False(os.OpenSession())
+        Finally
+            open = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TextVariable_WrittenIsReadBack()
         Assert.True(os.WriteSCVar(3, 5, "PIECE-42"))
         Assert.Equal("PIECE", os.ReadSCVar(3, 20))
@@ -79,6 +101,8 @@ Public Class OpenSeriesTests
         Assert.Equal(12.0, os.ReadDoubleVar(Var(5)))
         Assert.Equal(2.5, os.ReadVarE(Var(5)))
         Assert.Equal(-3.25, os.ReadVarL(Var(5)))
+        Assert.True(os.WriteDoubleVar(Var(6), -1.75))
+        Assert.Equal(-1.75, os.ReadDoubleVar(Var(6)))
     End Sub
 
     <Fact>
