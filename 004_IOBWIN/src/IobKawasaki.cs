@@ -73,6 +73,7 @@ namespace IOB_WIN
             catch (Exception exc)
             {
                 System.Console.WriteLine(exc.Message);
+                throw;
             }
 
         }

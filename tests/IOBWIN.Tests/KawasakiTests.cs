@@ -88,6 +88,26 @@ namespace IOBWIN.Tests
             }
         }
 
+        [Fact]
+        public void StartThatACommandFailsReportsTheAdapterNotStarted()
+        {
+            Controller.Connect("127.0.0.1").state["where"] = "x";
+            using (MpIoServer server = IobWin.StartServer())
+            using (IobWin.Setting("DemoIn", "False"))
+            {
+                AdapterForm form = IobWin.OpenAdapter(Code);
+                try
+                {
+                    Assert.Null(form.iob);
+                    Assert.StartsWith("Adapter NOT STARTED", IobWin.OnUi(() => IobWin.Field<System.Windows.Forms.ToolStripStatusLabel>(form, "lblStatus").Text));
+                }
+                finally
+                {
+                    IobWin.Close(form);
+                }
+            }
+        }
+
         [Theory]
         [InlineData(true, 4711)]   // "4711\r\n"
         [InlineData(false, 0)]     // undefined variable: the error reply is not a number
