@@ -12,7 +12,7 @@ namespace TwinCAT.Mdp
         { }
 
         /// <summary>
-        /// Each index is appended to the type name as "[n]"; the instance path is taken unchanged.
+        /// Each index is appended to the instance path as "[n]"; the type name is taken unchanged.
         /// </summary>
         public MdpSymbolInfo(string name, int[] indices, string typeName)
         {
@@ -22,7 +22,7 @@ namespace TwinCAT.Mdp
             {
                 for (int i = 0; i < indices.Length; i++)
                 {
-                    _type += string.Format("[{0}]", indices[i]);
+                    _path += string.Format("[{0}]", indices[i]);
                 }
             }
         }
